@@ -1,0 +1,53 @@
+Namespace Terrapene
+Friend Class frmAbout
+    Inherits System.Windows.Forms.Form
+
+    Private Const gREGKEYSYSINFO As String = "SOFTWARE\Microsoft\Shared Tools\MSINFO"
+	Private Const gREGVALSYSINFO As String = "PATH"
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        AddHandler MyBase.Load, AddressOf frmAbout_Load
+    End Sub
+
+	Private Sub cmdSysInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSysInfo.Click
+		StartSysInfo()
+	End Sub
+
+	Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
+		Me.Close()
+	End Sub
+
+	Private Sub cmdVersionCheck_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdVersionCheck.Click
+		Dim doVersionCheck As New frmVersion
+		' Modal and owned by this dialog, so the About window stays blocked until the version
+		' window closes.
+		doVersionCheck.ShowDialog(Me)
+	End Sub
+
+	Public Sub StartSysInfo()
+		Try
+			Dim SysInfoPath As String
+
+			'Try To Get System Info Program Path\Name From Registry...
+			SysInfoPath = CStr(QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, gREGKEYSYSINFO, gREGVALSYSINFO))
+
+			'Start SysInfo
+			Shell(SysInfoPath, Microsoft.VisualBasic.AppWinStyle.NormalFocus)
+		Catch ex As Exception
+			' A missing registry value or a path that cannot be started both end here and are
+			' reported in the user's language.
+			showErrorMessage(ex, createParameterObjectArray(), createParameterObjectArray(General.liLanguageEngine.GetListItem("98bc41dd-e56c-4bb2-9fa3-e1798c90ebfc")), 0)
+		End Try
+	End Sub
+
+	Private Sub Text1_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCopyrightInfo.Enter
+		cmdOK.Focus()
+	End Sub
+
+	Private Sub Image1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+	End Sub
+End Class
+End Namespace

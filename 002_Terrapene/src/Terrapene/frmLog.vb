@@ -1,0 +1,90 @@
+Namespace Terrapene
+Partial Friend Class frmLog
+    Inherits System.Windows.Forms.Form
+    Private objLog As New System.Collections.ArrayList
+    Public curLogText As String = ""
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        AddHandler Me.Load, AddressOf frmLog_Load
+        AddHandler Me.KeyDown, AddressOf frmLog_KeyDown
+        AddHandler cboLogLevel.SelectedIndexChanged, AddressOf cboLogLevel_SelectedIndexChanged
+        AddHandler chkNormal.CheckedChanged, AddressOf chkNormal_CheckedChanged
+        AddHandler chkFunctions.CheckedChanged, AddressOf chkFunctions_CheckedChanged
+        AddHandler chkWatch.CheckedChanged, AddressOf chkWatch_CheckedChanged
+        AddHandler chkEvent.CheckedChanged, AddressOf chkEvent_CheckedChanged
+        ' Both events are wired, so the handler runs on each value change and again when focus
+        ' leaves.
+        AddHandler txtMaxLog.Leave, AddressOf txtMaxLog_ValueChanged2
+        AddHandler txtMaxLog.ValueChanged, AddressOf txtMaxLog_ValueChanged
+        AddHandler txtTotalMaxLog.Leave, AddressOf txtMaxLength_ValueChanged2
+        AddHandler txtTotalMaxLog.ValueChanged, AddressOf txtMaxLength_ValueChanged
+        AddHandler chkError.CheckedChanged, AddressOf chkError_CheckedChanged
+        AddHandler chkCommon.CheckedChanged, AddressOf chkCommon_CheckedChanged
+    End Sub
+
+    Private Sub cmdClear_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClear.Click
+        ' Only the display is emptied; the stored entries in objLog remain.
+        txtLog.Text = ""
+    End Sub
+
+    Private Sub cmdClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdClose.Click
+        Me.Close()
+    End Sub
+
+    Private Sub cmdCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCopy.Click
+        ' Without the copy flag, the clipboard text does not stay after the application exits.
+        Windows.Forms.Clipboard.SetDataObject(txtLog.Text)
+    End Sub
+    Private Sub frmLog_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+
+        SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey & "\Window", "LogTop", TerrapeneFormsClass.LogForm.Top)
+        SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey & "\Window", "LogLeft", TerrapeneFormsClass.LogForm.Left)
+    End Sub
+    Public Sub updateLog(ByVal sf As AxShockwaveFlashObjects.AxShockwaveFlash)
+
+        Dim m_logidx As Integer
+        Dim m_logValue As String
+        Dim m_logLevel As Integer
+        Dim timestamp As String
+        Dim objLogLength As Integer
+        Dim startNum As Integer = 0
+        objLogLength = CInt(TerrapeneFormsClass.MainForm.sf.GetVariable("_root.logObj.length"))
+        ' Reads entries 0 to length-1; a length of zero adds nothing.
+        For m_logidx = startNum To objLogLength - 1
+            m_logValue = sf.GetVariable("_root.logObj." & m_logidx.ToString & ".logValue")
+            m_logLevel = CInt(sf.GetVariable("_root.logObj." & m_logidx.ToString & ".logLevel"))
+            timestamp = sf.GetVariable("_root.logObj." & m_logidx.ToString & ".timestamp")
+            addLog(New clsLogObj(m_logValue, Int(m_logLevel), timestamp))
+        Next m_logidx
+        updateLogText()
+
+    End Sub
+    Public Sub updateLogText()
+        If (curLogText <> "") Then
+            txtLog.Text &= curLogText
+            ' A zero cap means no limit. Otherwise only the newest characters are kept: at 1200
+            ' characters with a cap of 1000, Substring(200) keeps the last 1000.
+            If (txtLog.Text.Length > txtTotalMaxLog.Value) AndAlso (txtTotalMaxLog.Value <> 0) Then
+                txtLog.Text = txtLog.Text.Substring(txtLog.Text.Length - txtTotalMaxLog.Value)
+            End If
+            ' Moving the caret to the end scrolls the newest entries into view.
+            txtLog.Select(txtLog.Text.Length, 0)
+            txtLog.ScrollToCaret()
+            ' Pending text is reset after appending so the next call does not add it again.
+            curLogText = ""
+        End If
+    End Sub
+
+    Private Sub btnShowSeconds_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowSeconds.Click
+        Call refreshLog(True)
+    End Sub
+
+    Private Sub btnDeleteAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteAll.Click
+        objLog.Clear()
+        Call refreshLog(False)
+        System.GC.Collect()
+    End Sub
+End Class
+End Namespace
