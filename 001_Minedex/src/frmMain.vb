@@ -89,8 +89,8 @@ Public Class frmMain
         Dim root As RegistryKey = Registry.LocalMachine
         Dim subKey As RegistryKey = root.OpenSubKey("Software\Minedex\Products")
 
-        ' Get List of Installed Product Registry Keys
-        KeyNames = subKey.GetSubKeyNames()
+        ' Get List of Installed Product Registry Keys (none while no product has been installed)
+        KeyNames = If(subKey Is Nothing, New String() {}, subKey.GetSubKeyNames())
 
         ' Populate Products list
         Dim S As Integer
