@@ -135,6 +135,16 @@ namespace nsTerrapeneSupport
 
         }
 
+        public int recieveMessage(System.Windows.Forms.Message m)
+        {
+            return 0;
+        }
+
+        public short getCompositionShortValue(short index)
+        {
+            return 0;
+        }
+
         public void updateIMEWindowPosition(int x, int width)
         {
 
