@@ -2,18 +2,9 @@ Option Strict Off
 Option Explicit On
 Imports System.Threading
 Imports System.Runtime.InteropServices
-Namespace Obvarix
+Namespace Terrapene
 Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
-	''' <summary>
-	''' Every command, message and loading text in this form reaches the movie through SetVariable
-	''' on this control.
-	''' </summary>
-	Public WithEvents sf As AxShockwaveFlashObjects.AxShockwaveFlash
-    ''' <summary>
-    ''' Set by startCheckForUpdates. While it is True, no new update check starts.
-    ''' </summary>
-    Public bIsCheckingForUpdates As Boolean
 
     ''' <summary>
     ''' Menu commands reach the movie only as the value of its FSMENU variable. Each command is
@@ -198,8 +189,8 @@ Partial Friend Class frmMain
     ''' activated to bring it back in front.
     ''' </summary>
     Private Sub frmMain_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Enter
-        If ObvarixFormsClass.DownloadExecuteForm.Visible Then
-            ObvarixFormsClass.DownloadExecuteForm.Activate()
+        If TerrapeneFormsClass.DownloadExecuteForm.Visible Then
+            TerrapeneFormsClass.DownloadExecuteForm.Activate()
         End If
     End Sub
 
@@ -329,10 +320,20 @@ Partial Friend Class frmMain
 
 	End Function
 
-	Private WithEvents splashTimer As System.Timers.Timer
-	Dim totalSplashScreenTime As Integer 'length of the splash screen in milliseconds
-	Dim currentSplashScreenTime As Integer 'the amount of time the splash screen has been on
-	Dim timerInterval As Integer 'the amount of time between timer events
+	''' <summary>
+	''' Loads the language at that index of the engine's list and applies its texts; the choice is
+	''' kept under globalHKCUKey for the next start. False when the language or its texts fail.
+	''' </summary>
+	Private Function LoadValuesForALanguage(ByVal index As Integer) As Boolean
+		Try
+			If Not liLanguageEngine.ChangeLanguage(liLanguageEngine.GetLanguageID(index), liLanguageEngine.GetCountryID(index)) Then Return False
+			SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "LanguageID", liLanguageEngine.GetLanguageID(index))
+			SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "CountryID", liLanguageEngine.GetCountryID(index))
+			Return SetAllLanuageValues()
+		Catch ex As Exception
+			Return False
+		End Try
+	End Function
 
 	''' <summary>
 	''' Each tick adds timerInterval to currentSplashScreenTime. The first tick hides the main form
@@ -360,8 +361,8 @@ Partial Friend Class frmMain
 		fSplash.Show()
 
         ' MainForm must be set before thdMain starts, because the Shared startMainThread reaches
-        ' this form only through ObvarixFormsClass.MainForm.
-        ObvarixFormsClass.MainForm = Me
+        ' this form only through TerrapeneFormsClass.MainForm.
+        TerrapeneFormsClass.MainForm = Me
 
 		thdMain = New Thread(New ThreadStart(AddressOf startMainThread))
 		thdMain.Start()
@@ -375,10 +376,37 @@ Partial Friend Class frmMain
 	''' </summary>
 	Public Shared Sub startMainThread()
 
-        ObvarixFormsClass.MainForm.Hide()
-        ObvarixFormsClass.MainForm.Visible = False
-        ObvarixFormsClass.MainForm.mainThread()
+        TerrapeneFormsClass.MainForm.Hide()
+        TerrapeneFormsClass.MainForm.Visible = False
+        TerrapeneFormsClass.MainForm.mainThread()
 
+	End Sub
+	''' <summary>
+	''' The part of the load that runs on thdMain while the splash shows: the state the movie's
+	''' standards commands use. No window or movie call belongs here.
+	''' </summary>
+	Public Sub mainThread()
+		liStandards = New Hashtable
+		gStandardsDownloadQueue = New clsQueue
+	End Sub
+	''' <summary>
+	''' Called from the splash timer's thread once the splash time is up and mainThread has ended;
+	''' the work runs on the UI thread: close the splash, apply the language texts, build the
+	''' language menu, set the menus for a start without a project and show the window.
+	''' </summary>
+	Public Sub mainLoadFinished()
+		If InvokeRequired Then
+			BeginInvoke(New MethodInvoker(AddressOf mainLoadFinished))
+			Return
+		End If
+		If Not splashOverride AndAlso fSplash IsNot Nothing Then
+			fSplash.Close()
+			fSplash = Nothing
+		End If
+		SetAllLanguageItems()
+		BuildLanguageMenu()
+		MenuUpdate(False, 0, 0, 0, 0, 0, False, False)
+		Show()
 	End Sub
 	Private Sub frmMain_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Under Option Strict Off, Cancel holds the Boolean as a Short. It is reset to 0 below, so
@@ -528,7 +556,7 @@ Partial Friend Class frmMain
         Call openWebPage("http://www.vendor.example/redirect/?page=auditor_resources", "1")
 
     End Sub
-    Public Sub mnuHelpMinedexCorporationWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpMinedexCorporationWebsite.Click
+    Public Sub mnuHelpMinedexCorporationWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpQuaneLioWebsite.Click
 
         Call openWebPage("http://www.vendor.example/redirect/?page=minedex", "1")
 
@@ -538,7 +566,7 @@ Partial Friend Class frmMain
 	    fsmenu("SHOWHELPWINDOW")
 
     End Sub
-    Public Sub mnuHelpObvarixWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpObvarixWebsite.Click
+    Public Sub mnuHelpObvarixWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpTerrapeneWebsite.Click
 
         Call openWebPage("http://www.vendor.example/redirect/?page=home", "1")
 
@@ -843,13 +871,5 @@ Partial Friend Class frmMain
 	    fsmenu("CONNECTIONSCLEANUP")
 
     End Sub
-	''' <summary>
-	''' thdMain runs mainThread. The splash timer waits for it to end before finishing the load.
-	''' </summary>
-	Public thdMain As Thread
-	''' <summary>
-	''' While True, closing the window and mnuFileExit send no EXIT command.
-	''' </summary>
-	Public boolExiting As Boolean
 End Class
 End Namespace

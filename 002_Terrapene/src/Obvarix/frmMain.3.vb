@@ -7,32 +7,13 @@ Imports System
 
 Imports system.io
 
-Imports ObvarixSupport
+Imports nsTerrapeneSupport
 
-Imports ActiveReports
+Imports DataDynamics.ActiveReports
 
-Namespace Obvarix
+Namespace Terrapene
 Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
-	
-	''' <summary>
-	''' This is the subkey under Software\Minedex\Products whose ProductCode value identifies the
-	''' product to the update service.
-	''' </summary>
-	Private sObvarixCode As String
-	
-	'Update last menu code variables
-	Private bLastIsOnline As Boolean
-	Private iLastScreenMode As Integer
-	Private iLastNumProcessesSelected As Integer
-	Private iLastTurtleBoxSelected As Integer
-	Private iLastProjectAdminLevel As Integer
-	Private iLastProcessAdminLevel As Integer
-	Private bLastIsInSnapshot As Boolean
-	Private bLastProcessesInBuffer As Boolean
-	Private bLastInProject As Boolean
-	Private bLastCanEditProcessProperties As Boolean
-	Private bLastCanEditProcessPermissions As Boolean
 	
 	''' <summary>
 	''' Opening this item's popup sends the same command as clicking it. The same holds for the
@@ -205,7 +186,7 @@ Partial Friend Class frmMain
     Private Sub CheckForUpdates()
         Try
             Dim oUpdater As New DWUpdateServiceLib.Agent
-            Dim scode As String = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sObvarixCode, "ProductCode")
+            Dim scode As String = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sTerrapeneCode, "ProductCode")
 
             If oUpdater.IsConnectedEx(scode) Then
                 Dim oUpdates As DWUpdateServiceLib.Updates
@@ -290,7 +271,7 @@ Partial Friend Class frmMain
                 fsmessage("UPDATECLIENTMESSAGE")
                 bIsCheckingForUpdates = True
                 Dim oUpdater As New DWUpdateServiceLib.Agent
-                Dim scode As String = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sObvarixCode, "ProductCode")
+                Dim scode As String = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sTerrapeneCode, "ProductCode")
 
                 If oUpdater.IsConnectedEx(scode) Then
                     Dim oUpdates As DWUpdateServiceLib.Updates
@@ -367,7 +348,7 @@ Partial Friend Class frmMain
         ' The stage x is shifted by one unit before scaling, then half the padding is added for
         ' the left margin. With the numbers above, textX 10 becomes (10+1)*1 + 100 = 111.
         textX = (textX + 1) * ((sf.Width - padding) / iWidth) + padding / 2
-        gObvarixSupport.updateIMEWindowPosition(textX, textWidth)
+        gTerrapeneSupport.updateIMEWindowPosition(textX, textWidth)
     End Sub
 
     Public Function loadLanguageValuesForStandard(ByVal standardsFolder As String, ByVal standardNode As Chilkat.Xml, ByVal flashStandardsObject As String, ByVal isHeader As Boolean)

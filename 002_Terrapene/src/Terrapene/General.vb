@@ -184,6 +184,34 @@ Module General
 
 
     ''' <summary>
+    ''' The language comes from the user's key (LanguageID, CountryID; English by default), for
+    ''' simulation too. ConfigData gets the key=value lines of Terrapene.ini beside the program (a
+    ''' line starting with ; is a comment); GetAppSettings hands them to the movie.
+    ''' </summary>
+    Public Sub SetConfigurationData()
+        globalCurrentLanguageID = CStr(QueryValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "LanguageID"))
+        globalCurrentCountryID = CStr(QueryValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "CountryID"))
+        If globalCurrentLanguageID = "" Or globalCurrentCountryID = "" Then
+            globalCurrentLanguageID = "eng"
+            globalCurrentCountryID = "us"
+        End If
+        simLanguageID = globalCurrentLanguageID
+        simCountryID = globalCurrentCountryID
+        For Each line As String In System.IO.File.ReadAllLines(System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Terrapene.ini"))
+            If line.IndexOf("="c) > 0 And Not line.StartsWith(";") Then ConfigData.Add(line.Substring(0, line.IndexOf("="c)).Trim, line.Substring(line.IndexOf("="c) + 1).Trim)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The program starts offline, without a project; the movie goes online itself and MenuUpdate
+    ''' records it. Returns 1, so the start goes on.
+    ''' </summary>
+    Public Function setupOfflineSettings() As Integer
+        globalIsOnline = False
+        Return 1
+    End Function
+
+    ''' <summary>
     ''' Both keys follow globalIsSimulation as it is when this runs. The HKLM and HKCU paths are
     ''' always the same string.
     ''' </summary>
@@ -469,6 +497,10 @@ Module General
         ' A parameterless entry point for a thread. gStandardFileCheckXML and
         ' gStandardFileCheckURL must be set before the thread starts.
         standardFileCheck(gStandardFileCheckXML, gStandardFileCheckURL)
+    End Sub
+
+    ' Declaration until the standards issue writes it.
+    Public Sub standardFileCheck(ByVal xml As String, ByVal url As String)
     End Sub
 
     Public Function hashMatchesFile(ByVal hashValue As String, ByVal Filename As String) As Boolean

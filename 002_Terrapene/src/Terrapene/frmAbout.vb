@@ -49,5 +49,8 @@ Friend Class frmAbout
 	Private Sub Image1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 	End Sub
+    ' Declaration until the About box issue writes it.
+    Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
 End Class
 End Namespace

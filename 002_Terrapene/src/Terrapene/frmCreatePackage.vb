@@ -72,5 +72,8 @@ Friend Class frmCreatePackage
             e.Cancel = True
         End If
     End Sub
+    ' Declaration until the packages issue writes the worker.
+    Public Sub CreatePackage()
+    End Sub
 End Class
 End Namespace

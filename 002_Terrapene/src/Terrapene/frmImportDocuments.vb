@@ -81,5 +81,8 @@ Public Class frmImportDocuments
 
     End Sub
     Public WithEvents ckzip As Chilkat.Zip
+    ' Declaration until the server documents issue writes the worker.
+    Public Sub importDocuments()
+    End Sub
 End Class
 End Namespace

@@ -357,5 +357,11 @@ ERR_CHECKIFVALIDPACKAGE:
 			e.Cancel = True
 		End If
 	End Sub
+	' Declarations until the packages issue writes the worker.
+	Public Sub ImportPackageOffline()
+	End Sub
+	Private Function NewID(ByVal oldID As String) As String
+		Return oldID
+	End Function
 End Class
 End Namespace

@@ -86,5 +86,36 @@ Partial Friend Class frmLog
         Call refreshLog(False)
         System.GC.Collect()
     End Sub
+    ' Declarations until the log window's issue writes them.
+    Public Sub addLog(ByVal entry As clsLogObj)
+    End Sub
+    Private Sub refreshLog(ByVal showSeconds As Boolean)
+    End Sub
+    Private Sub frmLog_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub frmLog_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    End Sub
+    Private Sub cboLogLevel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub chkNormal_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub chkFunctions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub chkWatch_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub chkEvent_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub chkError_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub chkCommon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub txtMaxLog_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub txtMaxLog_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub txtMaxLength_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+    Private Sub txtMaxLength_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
 End Class
 End Namespace

@@ -1,6 +1,5 @@
 #Region " Imports "
 
-Imports TerrapeneSupport.General
 
 #End Region
 

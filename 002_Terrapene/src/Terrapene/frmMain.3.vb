@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices.UCOMIPersistFile
 Imports System.Data.OleDb
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -292,6 +291,10 @@ Partial Friend Class frmMain
         End Try
     End Sub
 
+
+    ' Declaration until the reports issue writes it.
+    Sub OpenClauseUsageReport(ByRef xmldata As String)
+    End Sub
 
     Sub OpenDocumentErrorReport(ByRef xmldata As String)
         Try

@@ -70,7 +70,7 @@ Public Class frmUploadFile
 
 
             'open the file for reading
-            fs = New FileStream(filename, FileMode.Open, FileAccess.Read)
+            fs = New FileStream(filename, FileMode.Open, IO.FileAccess.Read)
 
             'use binary reader for a filestream
             br = New BinaryReader(fs)

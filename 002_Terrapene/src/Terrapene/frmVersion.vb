@@ -218,5 +218,8 @@ Public Class frmVersion
 
     End Function
 
+    ' Declaration until the About box issue writes it.
+    Private Sub BuildSysInfo(ByRef sContent As String)
+    End Sub
 End Class
 End Namespace

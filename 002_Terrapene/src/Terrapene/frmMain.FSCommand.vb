@@ -1,0 +1,83 @@
+Imports AxShockwaveFlashObjects
+
+Namespace Terrapene
+Partial Friend Class frmMain
+
+    ''' <summary>
+    ''' The movie's calls to the host (the convention of the command table): args holds the values
+    ''' in the called routine's parameter order separated by |, a single value takes args whole, a
+    ''' result goes back in the movie variable FSReturnValue, and an unknown command is logged.
+    ''' One Case per command; it runs on the UI thread.
+    ''' </summary>
+    Private Sub sf_FSCommand(ByVal sender As Object, ByVal e As _IShockwaveFlashEvents_FSCommandEvent) Handles sf.FSCommand
+        If InvokeRequired Then
+            Invoke(New _IShockwaveFlashEvents_FSCommandEventHandler(AddressOf sf_FSCommand), sender, e)
+            Return
+        End If
+        log("VB: FSCOMMAND """ & e.command & """ args """ & e.args & """", 5)
+        Dim a() As String
+        Select Case e.command
+            ' start/menus
+            Case "END"
+                boolExiting = True
+                If gStandardsFileCheckThread IsNot Nothing Then abortThread(gStandardsFileCheckThread)
+                Application.Exit()
+
+            Case "MENUUPDATE"
+                a = splitFSArgs(e.args, 11)
+                MenuUpdate(CBool(a(0)), CShort(a(1)), CShort(a(2)), CShort(a(3)), CShort(a(4)), CShort(a(5)), CBool(a(6)), CBool(a(7)), CBool(If(a(8), "False")), CBool(If(a(9), "False")), CBool(If(a(10), "False")))
+
+            Case "LASTMENUUPDATE"
+                LastMenuUpdate()
+
+            Case "GETREGSETTING"
+                getRegSetting(e.args)
+
+            Case "GETAPPSETTINGS"
+                GetAppSettings()
+
+            ' files
+
+            ' packages
+
+            ' documents
+
+            ' reports
+
+            ' updates
+
+            ' standards
+
+            ' IME
+
+            ' log
+
+            Case Else
+                log("VB: unknown FSCOMMAND """ & e.command & """", 5)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Splits args into count fields at |. The free-text field (by default the last) keeps any
+    ''' surplus |, so "*.txml|*.txml|C:\" with count 2 and freeField 0 gives "*.txml|*.txml" and
+    ''' "C:\". Fields not sent are Nothing.
+    ''' </summary>
+    Private Shared Function splitFSArgs(ByVal args As String, ByVal count As Integer, Optional ByVal freeField As Integer = -1) As String()
+        Dim parts() As String = args.Split("|"c)
+        Dim fields(count - 1) As String
+        Dim surplus As Integer = Math.Max(parts.Length - count, 0)
+        If freeField < 0 Then freeField = count - 1
+        For i As Integer = 0 To Math.Min(count, parts.Length) - 1
+            If i < freeField Then
+                fields(i) = parts(i)
+            ElseIf i = freeField Then
+                fields(i) = String.Join("|", parts, i, surplus + 1)
+            Else
+                fields(i) = parts(i + surplus)
+            End If
+        Next
+        Return fields
+    End Function
+
+End Class
+End Namespace

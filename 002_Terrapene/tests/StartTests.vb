@@ -1,0 +1,28 @@
+Imports Microsoft.Win32
+
+Public Class StartTests
+    ''' <summary>The language the user chose last (HKCU LanguageID/CountryID), else English; the settings file fills ConfigData.</summary>
+    <Fact>
+    Public Sub SetConfigurationDataTakesTheUsersLanguageAndTheSettingsFile()
+        initClientGlobals()
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(globalHKCUKey)
+        Dim savedLanguage As Object = key.GetValue("LanguageID"), savedCountry As Object = key.GetValue("CountryID")
+        Try
+            key.DeleteValue("LanguageID", False)
+            key.DeleteValue("CountryID", False)
+            ConfigData = CreateObject("Scripting.Dictionary")
+            SetConfigurationData()
+            Assert.Equal("eng|us", globalCurrentLanguageID & "|" & globalCurrentCountryID)
+            Assert.Contains("ServerURL", ConfigData.Keys)
+
+            key.SetValue("LanguageID", "ger")
+            key.SetValue("CountryID", "de")
+            ConfigData = CreateObject("Scripting.Dictionary")
+            SetConfigurationData()
+            Assert.Equal("ger|de", globalCurrentLanguageID & "|" & globalCurrentCountryID)
+        Finally
+            If savedLanguage Is Nothing Then key.DeleteValue("LanguageID", False) Else key.SetValue("LanguageID", savedLanguage)
+            If savedCountry Is Nothing Then key.DeleteValue("CountryID", False) Else key.SetValue("CountryID", savedCountry)
+        End Try
+    End Sub
+End Class
