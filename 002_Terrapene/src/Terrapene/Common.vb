@@ -20,10 +20,10 @@ Public Class MessageFilter
                 TerrapeneFormsClass.MainForm.fsmessage("PASTE")
             ElseIf GetAsyncKeyState(Keys.ControlKey) And GetAsyncKeyState(Keys.X) Then
                 TerrapeneFormsClass.MainForm.fsmessage("CUT")
-            ElseIf GetAsyncKeyState(Keys.ControlKey) And GetAsyncKeyState(Keys.F) Then
-                TerrapeneFormsClass.MainForm.fsmessage("ADDSTAR")
             ElseIf GetAsyncKeyState(Keys.ControlKey) And GetAsyncKeyState(Keys.ShiftKey) And GetAsyncKeyState(Keys.F) Then
                 TerrapeneFormsClass.MainForm.fsmessage("REMOVESTAR")
+            ElseIf GetAsyncKeyState(Keys.ControlKey) And GetAsyncKeyState(Keys.F) Then
+                TerrapeneFormsClass.MainForm.fsmessage("ADDSTAR")
             End If
 
         End If

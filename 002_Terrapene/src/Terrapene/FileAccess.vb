@@ -365,7 +365,7 @@ Module FileAccess
                     rc = 3
                 End If
             Catch dirnf As System.IO.DirectoryNotFoundException
-
+                rc = 4
             Catch filenf As System.IO.FileNotFoundException
                 rc = 4
             Catch uae As System.UnauthorizedAccessException
@@ -1019,7 +1019,7 @@ Module FileAccess
             Else
                 If Not (avoidRecursion) Then
                     ' fileExistsSpecial codes 1 to 4 map to 3 to 6.
-                    Dim ff As Integer = fileExistsSpecial(folderName, False, True)
+                    Dim ff As Integer = fileExistsSpecial(folderName.TrimEnd("\"c), False, True)
                     If ff = 1 Then
                         rc = FOLDER_TO_FILE_MATCH_FULL_PERMISSIONS
                     ElseIf ff = 2 Then

@@ -90,7 +90,7 @@ Public Class HashInfo
 
         If (IO.File.Exists(fileName)) Then
 
-            stream = IO.File.Open(fileName, FileMode.Open)
+            stream = IO.File.OpenRead(fileName)
             hash = mySHA.ComputeHash(stream)
             stream.Close()
 

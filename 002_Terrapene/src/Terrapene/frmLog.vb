@@ -86,36 +86,109 @@ Partial Friend Class frmLog
         Call refreshLog(False)
         System.GC.Collect()
     End Sub
-    ' Declarations until the log window's issue writes them.
+    ''' <summary>
+    ''' Keeps the entry; when its level's box is checked, its line waits in curLogText for
+    ''' updateLogText.
+    ''' </summary>
     Public Sub addLog(ByVal entry As clsLogObj)
+        objLog.Add(entry)
+        If isLevelShown(entry.getLogLevel) Then curLogText &= formatLogLine(entry)
     End Sub
+
+    ''' <summary>
+    ''' Shows the kept entries again under the current filters; with showSeconds only those of
+    ''' the last txtSeconds seconds (an entry whose time cannot be read is left out then).
+    ''' </summary>
     Private Sub refreshLog(ByVal showSeconds As Boolean)
+        Dim entry As clsLogObj
+        Dim logTime As Date
+        txtLog.Text = ""
+        curLogText = ""
+        For Each entry In objLog
+            If isLevelShown(entry.getLogLevel) Then
+                ' The time is the text before the milliseconds, e.g. "7:40:31 PM" of "7:40:31 PM:123".
+                If Not showSeconds OrElse (entry.getDate.LastIndexOf(":") > 0 AndAlso Date.TryParse(entry.getDate.Substring(0, entry.getDate.LastIndexOf(":")), logTime) AndAlso Now.Subtract(logTime).TotalSeconds <= txtSeconds.Value) Then
+                    curLogText &= formatLogLine(entry)
+                End If
+            End If
+        Next
+        updateLogText()
     End Sub
+
+    ''' <summary>
+    ''' Levels 0 to 5 are Normal, Functions, Watch, Event, Error and Common (the host logs at
+    ''' 5); any other level has no box and is always shown.
+    ''' </summary>
+    Private Function isLevelShown(ByVal level As Integer) As Boolean
+        Dim boxes() As CheckBox = {chkNormal, chkFunctions, chkWatch, chkEvent, chkError, chkCommon}
+        Return level < 0 OrElse level > 5 OrElse boxes(level).Checked
+    End Function
+
+    ''' <summary>
+    ''' One line per entry: time, level and text; txtMaxLog (not 0) caps the text's length.
+    ''' </summary>
+    Private Function formatLogLine(ByVal entry As clsLogObj) As String
+        Dim text As String = entry.getLogString
+        If txtMaxLog.Value <> 0 AndAlso text.Length > txtMaxLog.Value Then text = text.Substring(0, CInt(txtMaxLog.Value))
+        Return entry.getDate & " [" & entry.getLogLevel & "] " & text & vbCrLf
+    End Function
+
     Private Sub frmLog_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim top As Object = QueryValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey & "\Window", "LogTop")
+        Dim left As Object = QueryValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey & "\Window", "LogLeft")
+        If CStr(top) <> "" And CStr(left) <> "" Then
+            Me.Top = CInt(top)
+            Me.Left = CInt(left)
+        End If
+        If cboLogLevel.Items.Count = 0 Then
+            cboLogLevel.Items.AddRange(New Object() {"All", chkNormal.Text, chkFunctions.Text, chkWatch.Text, chkEvent.Text, chkError.Text, chkCommon.Text})
+            cboLogLevel.SelectedIndex = 0
+        End If
     End Sub
+
     Private Sub frmLog_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' "All" checks every level; a single level checks only its own box.
+    ''' </summary>
     Private Sub cboLogLevel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim boxes() As CheckBox = {chkNormal, chkFunctions, chkWatch, chkEvent, chkError, chkCommon}
+        For i As Integer = 0 To boxes.Length - 1
+            boxes(i).Checked = (cboLogLevel.SelectedIndex = 0 Or cboLogLevel.SelectedIndex = i + 1)
+        Next
     End Sub
+
     Private Sub chkNormal_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub chkFunctions_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub chkWatch_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub chkEvent_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub chkError_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub chkCommon_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub txtMaxLog_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub txtMaxLog_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub txtMaxLength_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
     Private Sub txtMaxLength_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+        Call refreshLog(False)
     End Sub
 End Class
 End Namespace

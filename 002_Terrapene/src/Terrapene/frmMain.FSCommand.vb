@@ -36,7 +36,119 @@ Partial Friend Class frmMain
             Case "GETAPPSETTINGS"
                 GetAppSettings()
 
+            Case "OPENWEBPAGE"
+                a = splitFSArgs(e.args, 2, 0)
+                sf.SetVariable("FSReturnValue", CStr(openWebPage(a(0), If(a(1), "0"))))
+
+            Case "VALIDATEWEBPAGE"
+                Dim url As String = e.args, hasUnicode As Integer
+                Dim valid As String = validateWebPage(url, hasUnicode)
+                sf.SetVariable("FSReturnData", url)
+                sf.SetVariable("FSReturnValue", valid)
+
+            Case "LOADHELPFILE"
+                a = splitFSArgs(e.args, 2)
+                LoadHelpFile(a(0), a(1))
+
+            Case "SHOWPROGRESS"
+                ShowProgress(CSng(e.args))
+
+            Case "HIDEPROGRESS"
+                HideProgress()
+
             ' files
+            Case "SAVESTRING"
+                a = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(saveString(a(0), a(1))))
+
+            Case "LOADSTRING"
+                Dim data As String = ""
+                Dim rc As Integer = loadString(e.args, data)
+                sf.SetVariable("FSReturnData", data)
+                sf.SetVariable("FSReturnValue", CStr(rc))
+
+            Case "LOADBINARY"
+                sf.SetVariable("FSReturnValue", loadBinary(e.args))
+
+            Case "ISVALIDXML"
+                sf.SetVariable("FSReturnValue", CStr(isValidXML(e.args)))
+
+            Case "CREATEFOLDER"
+                sf.SetVariable("FSReturnValue", CStr(createFolder(e.args)))
+
+            Case "DELETEFILE"
+                sf.SetVariable("FSReturnValue", CStr(deleteFile(e.args)))
+
+            Case "DELETEFOLDER"
+                sf.SetVariable("FSReturnValue", CStr(deleteFolder(e.args)))
+
+            Case "COPYFILE"
+                a = splitFSArgs(e.args, 2)
+                copyFile(a(0), a(1))
+
+            Case "COPYFILERETURNEXISTS"
+                a = splitFSArgs(e.args, 2)
+                Try
+                    sf.SetVariable("FSReturnValue", CStr(copyFileReturnExists(a(0), a(1))))
+                Catch ex As IO.PathTooLongException
+                    log("VB: COPYFILERETURNEXISTS path too long", 5)
+                    sf.SetVariable("FSReturnValue", CStr(False))
+                End Try
+
+            Case "MOVEPATH"
+                a = splitFSArgs(e.args, 4)
+                Dim moved As String = movePath(a(0), a(1), CBool(a(2)), CBool(If(a(3), "True")))
+                sf.SetVariable("FSReturnData", a(1))
+                sf.SetVariable("FSReturnValue", moved)
+
+            Case "FILEEXISTS"
+                sf.SetVariable("FSReturnValue", CStr(fileExistsSpecial(e.args)))
+
+            Case "FOLDEREXISTS"
+                sf.SetVariable("FSReturnValue", CStr(folderExistsSpecial(e.args)))
+
+            Case "FILEEXISTSTHREADED"
+                gPathLocationForThread = e.args
+                Dim check As New Threading.Thread(AddressOf fileExistsSpecialThreaded)
+                check.Start()
+
+            Case "FOLDEREXISTSTHREADED"
+                gPathLocationForThread = e.args
+                Dim check As New Threading.Thread(AddressOf folderExistsSpecialThreaded)
+                check.Start()
+
+            Case "SELECTFILE"
+                a = splitFSArgs(e.args, 2, 0)
+                sf.SetVariable("FSReturnValue", selectFile(a(0), If(a(1), "")))
+
+            Case "SELECTFOLDER"
+                sf.SetVariable("FSReturnValue", selectFolder(e.args))
+
+            Case "SELECTFILETOSAVE"
+                a = splitFSArgs(e.args, 5, 0)
+                sf.SetVariable("FSReturnValue", selectFileToSave(a(0), If(a(1), ""), If(a(2), ""), If(a(3), ""), If(a(4), "")))
+
+            Case "EXECUTE"
+                a = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(cmdExecute(a(0), If(a(1), ""))))
+
+            Case "REMOVEGUIDS"
+                Dim text As String = e.args
+                removeGuids(text)
+                sf.SetVariable("FSReturnValue", text)
+
+            Case "MAKEFILENAMEVALID"
+                Dim filename As String = e.args
+                makeFilenameValid(filename)
+                sf.SetVariable("FSReturnValue", filename)
+
+            Case "GENERATEVALIDSTRING"
+                sf.SetVariable("FSReturnValue", generateValidString(e.args))
+
+            Case "HASHMATCHESFILE"
+                a = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(hashMatchesFile(a(0), a(1))))
+
 
             ' packages
 
@@ -49,8 +161,47 @@ Partial Friend Class frmMain
             ' standards
 
             ' IME
+            Case "UPDATEIMEPOSITION"
+                a = splitFSArgs(e.args, 2)
+                gCurrentTextX = CInt(a(0))
+                gCurrentTextWidth = CInt(a(1))
+                updateIMEWindowPosition(gCurrentTextX, gCurrentTextWidth)
+
+            Case "ENABLEIME"
+                gTerrapeneSupport.enableIME(If(CBool(e.args), 1, 0))
+
+            Case "ENDCOMPOSITION"
+                sf.SetVariable("FSReturnValue", CStr(gTerrapeneSupport.endComposition()))
+
+            Case "CLEARCOMPOSITION"
+                gTerrapeneSupport.clearCompositionString()
+
+            Case "GETCOMPOSITIONSTRING"
+                sf.SetVariable("FSReturnValue", getCompositionString())
+
+            Case "COMPOSITIONENDEDVIAENTER"
+                sf.SetVariable("FSReturnValue", CStr(gTerrapeneSupport.compositionEndedViaEnter()))
+
+            Case "CONTAINSUNICODE"
+                sf.SetVariable("FSReturnValue", CStr(stringContainsUnicodeData(e.args)))
+
 
             ' log
+            Case "SHOWLOG"
+                ' The log window runs modally on its own thread, STA for the clipboard (Copy).
+                If logThread Is Nothing OrElse Not logThread.IsAlive Then
+                    logThread = New Threading.Thread(AddressOf startLogThread)
+                    logThread.SetApartmentState(Threading.ApartmentState.STA)
+                    logThread.Start()
+                End If
+
+            Case "UPDATELOG"
+                TerrapeneForms.LogForm.updateLog(sf)
+
+            Case "LOG"
+                a = splitFSArgs(e.args, 2, 0)
+                log(a(0), CShort(If(a(1), "5")))
+
 
             Case Else
                 log("VB: unknown FSCOMMAND """ & e.command & """", 5)
