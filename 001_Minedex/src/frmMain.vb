@@ -42,6 +42,8 @@ Public Class frmMain
         ' code then comes from General rather than from the product list.
         If General.bRemote Then
             TabControl.TabPages.Remove(tpgProducts)
+            ' Mono leaves the remaining page hidden after the selected page is removed.
+            tpgUpdates.Show()
             txtUpdateDescription.Text = ""
             lblStep.Text = ""
             lblStatus.Text = ""
@@ -132,7 +134,7 @@ Public Class frmMain
             For X = 0 To _Products.Length - 1
                 ' List positions match _Products indexes one to one. CheckForUpdates relies on
                 ' this to map the selected item back to its product code.
-                lstProducts.Items.Add(_Products(X).Name)
+                lstProducts.Items.Add(_Products(X).Name & "")
 
             Next X
             ' Selecting the first product guarantees a valid SelectedIndex when CheckForUpdates
