@@ -1,0 +1,84 @@
+Imports System.IO
+Imports System.Xml
+Imports Microsoft.Win32
+
+Public Class StartUpTests
+    Private Const UserKey As String = "HKEY_CURRENT_USER\Software\Minedex\Updater"
+
+    <Fact>
+    Public Sub CommandLineSetsRemoteModeAndWritesApp()
+        Updater.KeepUserSettings(
+            Sub()
+                Updater.RunMain(
+                    Sub()
+                        Dim f As frmMain = General.mFrmMain
+                        Assert.Equal("{CODE}", General.m_sProductCode)
+                        Assert.False(f.TabControl.TabPages.Contains(f.tpgProducts))
+                        Assert.True(f.tpgUpdates.Visible)
+                    End Sub, "/c", "{CODE}", "/unknown", "/a", "/opt/app/Terrapene.exe")
+                Assert.Equal("/opt/app/Terrapene.exe", Registry.GetValue(UserKey, "app", Nothing))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LanguageMenuReloadsTextsAndTheChoiceIsKept()
+        Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim config As String = Path.Combine(folder, "app.cnfg.xml")
+        Dim original As String = File.ReadAllText(config)
+        ' a second pack: every English text with a mark before it
+        Dim pack As New XmlDocument
+        pack.Load(Path.Combine(folder, "eng.us.xml"))
+        For Each term As XmlElement In pack.SelectNodes("//term")
+            term.InnerText = "[xx] " & term.InnerText
+        Next
+        pack.Save(Path.Combine(folder, "tst.xx.xml"))
+        File.WriteAllText(config, original.Replace("</languages>", "<language id=""tst"" country=""xx"" name=""Test"" pack=""tst.xx.xml"" /></languages>"))
+        Try
+            Updater.KeepUserSettings(
+                Sub()
+                    Registry.SetValue(UserKey & "\Language", "LanguageID", "tst")
+                    Registry.SetValue(UserKey & "\Language", "CountryID", "xx")
+                    Updater.RunMain(
+                        Sub()
+                            Dim f As frmMain = General.mFrmMain
+                            Assert.Equal("[xx] Search for Updates", f.btnProduct.Text)
+                            Assert.Equal(2, f.mnuLanguages.MenuItems.Count)
+                            Assert.True(f.mnuLanguages.MenuItems(1).Checked)
+                            f.mnuLanguages.MenuItems(0).PerformClick()
+                            Assert.Equal("Search for Updates", f.btnProduct.Text)
+                            Assert.Equal("&System", f.mnuSystem.Text)
+                            Assert.Equal("Products", f.tpgProducts.Text)
+                        End Sub)
+                    Assert.Equal("eng", Registry.GetValue(UserKey & "\Language", "LanguageID", Nothing))
+                    Assert.Equal("us", Registry.GetValue(UserKey & "\Language", "CountryID", Nothing))
+                End Sub)
+        Finally
+            File.WriteAllText(config, original)
+            File.Delete(Path.Combine(folder, "tst.xx.xml"))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartUpErrorShowsDialogWithDetailsAndCopy()
+        Updater.KeepUserSettings(
+            Sub()
+                ' a value flag given last
+                Updater.RunMain(
+                    Sub()
+                        Dim f As frmError = CType(Application.OpenForms(Application.OpenForms.Count - 1), frmError)
+                        Assert.Contains("Index was outside the bounds of the array.", f.txtError.Text)
+                        Assert.True(f.txtError.Top >= f.ClientSize.Height)
+                        f.btnDetails.PerformClick()
+                        Assert.Equal(248, f.Height)
+                        Assert.Equal("Hide Details", f.btnDetails.Text)
+                        Assert.True(f.txtError.Bottom <= f.ClientSize.Height)
+                        f.btnCopy.PerformClick()
+                        Assert.Equal(f.txtError.Text, Clipboard.GetText())
+                        f.btnDetails.PerformClick()
+                        Assert.Equal(144, f.Height)
+                        Assert.True(f.txtError.Top >= f.ClientSize.Height)
+                    End Sub, "/c")
+            End Sub)
+    End Sub
+
+End Class
