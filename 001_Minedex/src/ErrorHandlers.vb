@@ -31,7 +31,7 @@ Public Class ErrorHandlers
             Dim errorMessage As frmError
 
             'Default error text, with location and generic details...
-            errorText = replaceBlankTermWithValue("a727d27b-68eb-4509-9235-0c8a2afc1741", "Application:") & " " & ex.Source & vbNewLine & replaceBlankTermWithValue("dbbb4a99-2bd7-4096-bf6d-a79921a4231f", "Error Message:") & " " & ex.Message & vbNewLine & replaceBlankTermWithValue("2c243158-d5ef-431d-8148-66cde74273c9", "Error Located") & ex.StackTrace.Substring(2) & vbNewLine & replaceBlankTermWithValue("81d3d818-a7f7-4035-b75b-8ea8bf57c205", "Help Link:") & " "
+            errorText = replaceBlankTermWithValue("a727d27b-68eb-4509-9235-0c8a2afc1741", "Application:") & " " & ex.Source & vbNewLine & replaceBlankTermWithValue("dbbb4a99-2bd7-4096-bf6d-a79921a4231f", "Error Message:") & " " & ex.Message & vbNewLine & replaceBlankTermWithValue("2c243158-d5ef-431d-8148-66cde74273c9", "Error Located") & " " & ex.StackTrace.TrimStart() & vbNewLine & replaceBlankTermWithValue("81d3d818-a7f7-4035-b75b-8ea8bf57c205", "Help Link:") & " "
             ' In Visual Basic, a HelpLink of Nothing also equals "", so it shows as None.
             If ex.HelpLink = "" Then
                 errorText &= replaceBlankTermWithValue("e37fb07b-d6f7-487d-9bd1-6cf1d5bec4c4", "None")

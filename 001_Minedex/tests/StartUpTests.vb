@@ -67,6 +67,7 @@ Public Class StartUpTests
                     Sub()
                         Dim f As frmError = CType(Application.OpenForms(Application.OpenForms.Count - 1), frmError)
                         Assert.Contains("Index was outside the bounds of the array.", f.txtError.Text)
+                        Assert.Contains("Error Located at Minedex.General.Main", f.txtError.Text)
                         Assert.True(f.txtError.Top >= f.ClientSize.Height)
                         f.btnDetails.PerformClick()
                         Assert.Equal(248, f.Height)
