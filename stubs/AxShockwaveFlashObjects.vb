@@ -40,13 +40,14 @@ Namespace AxShockwaveFlashObjects
             Dim pnlCommand As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True}
             Dim pnlVariable As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True}
             txtCommand.Name = "txtCommand" : txtArgs.Name = "txtArgs" : txtName.Name = "txtName" : txtValue.Name = "txtValue"
-            txtCommand.Width = 160 : txtArgs.Width = 420 : txtName.Width = 160 : txtValue.Width = 420
+            txtCommand.Width = 160 : txtArgs.Width = 320 : txtName.Width = 160 : txtValue.Width = 320
             btnCommand.Text = "FSCommand" : btnSet.Text = "SetVariable"
             btnCommand.AutoSize = True : btnSet.AutoSize = True
             pnlCommand.Controls.AddRange(New Control() {New Label With {.Text = "Command", .AutoSize = True}, txtCommand, New Label With {.Text = "Args", .AutoSize = True}, txtArgs, btnCommand})
             pnlVariable.Controls.AddRange(New Control() {New Label With {.Text = "Variable", .AutoSize = True}, txtName, New Label With {.Text = "Value", .AutoSize = True}, txtValue, btnSet})
             lstVariables.Dock = DockStyle.Fill
             lstVariables.IntegralHeight = False
+            lstVariables.ItemHeight = lstVariables.Font.Height + 4
             Controls.Add(lstVariables)
             Controls.Add(pnlVariable)
             Controls.Add(pnlCommand)
@@ -61,8 +62,9 @@ Namespace AxShockwaveFlashObjects
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
 
-        ''' <summary>Keeps the value (as text) and lists it; may be called from any thread.</summary>
+        ''' <summary>Keeps the value as text (Nothing as "") and lists it; may be called from any thread.</summary>
         Public Sub SetVariable(ByVal name As String, ByVal value As String)
+            value = If(value, "")
             SyncLock m_variables
                 m_variables(name) = value
             End SyncLock

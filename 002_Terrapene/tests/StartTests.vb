@@ -26,3 +26,17 @@ Public Class StartTests
         End Try
     End Sub
 End Class
+
+Public Class MainWindowTests
+    ''' <summary>Main's parts: language engine, packs, splash, mainThread, then mainLoadFinished shows the window in English.</summary>
+    <Fact>
+    Public Sub TheStartEndsInTheMainWindowWithTheEnglishTexts()
+        Dim f As frmMain = TerrapeneHost.Start()
+        Assert.Same(f, TerrapeneFormsClass.MainForm)
+        Assert.NotNull(liStandards)
+        Assert.Equal("Terrapene Process Management Suite", f.Text)
+        Assert.Equal("&System|E&xit|&Tools|&Help", f.mnuSystem.Text & "|" & f.mnuSystemExit.Text & "|" & f.mnuTools.Text & "|" & f.mnuHelp.Text)
+        ' one language pack: no language menu
+        Assert.False(f.mnuLanguage.Visible)
+    End Sub
+End Class

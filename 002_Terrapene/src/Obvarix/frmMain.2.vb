@@ -368,6 +368,7 @@ Partial Friend Class frmMain
 		thdMain.Start()
 		' timerInterval is both the timer period in milliseconds and the step added on each tick.
 		splashTimer = New System.Timers.Timer(timerInterval)
+		splashTimer.SynchronizingObject = Me
 		splashTimer.Start()
 	End Sub
 	''' <summary>
@@ -390,15 +391,13 @@ Partial Friend Class frmMain
 		gStandardsDownloadQueue = New clsQueue
 	End Sub
 	''' <summary>
-	''' Called from the splash timer's thread once the splash time is up and mainThread has ended;
-	''' the work runs on the UI thread: close the splash, apply the language texts, build the
-	''' language menu, set the menus for a start without a project and show the window.
+	''' Called by the splash timer (on the UI thread) once the splash time is up and mainThread has
+	''' ended: close the splash, apply the language texts, build the language menu, set the menus
+	''' for a start without a project and show the window. A tick already queued when the timer
+	''' stopped finds it disabled and does nothing.
 	''' </summary>
 	Public Sub mainLoadFinished()
-		If InvokeRequired Then
-			BeginInvoke(New MethodInvoker(AddressOf mainLoadFinished))
-			Return
-		End If
+		If Not splashTimer.Enabled Then Exit Sub
 		If Not splashOverride AndAlso fSplash IsNot Nothing Then
 			fSplash.Close()
 			fSplash = Nothing
