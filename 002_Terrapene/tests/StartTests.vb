@@ -5,6 +5,7 @@ Public Class StartTests
     <Fact>
     Public Sub SetConfigurationDataTakesTheUsersLanguageAndTheSettingsFile()
         initClientGlobals()
+        Dim existed As Boolean = Registry.CurrentUser.OpenSubKey(globalHKCUKey) IsNot Nothing
         Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(globalHKCUKey)
         Dim savedLanguage As Object = key.GetValue("LanguageID"), savedCountry As Object = key.GetValue("CountryID")
         Try
@@ -23,6 +24,7 @@ Public Class StartTests
         Finally
             If savedLanguage Is Nothing Then key.DeleteValue("LanguageID", False) Else key.SetValue("LanguageID", savedLanguage)
             If savedCountry Is Nothing Then key.DeleteValue("CountryID", False) Else key.SetValue("CountryID", savedCountry)
+            If Not existed Then Registry.CurrentUser.DeleteSubKeyTree(globalHKCUKey)
         End Try
     End Sub
 End Class
