@@ -11,6 +11,7 @@ class Module
     /// PreserveSig returns the raw result, so failure shows up as zero or null and never as an
     /// exception.
     /// </summary>
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -18,6 +19,7 @@ class Module
     unsafe public extern static int ImmReleaseContext(
     HWND__* p0, HIMC__* p1);
 
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -29,6 +31,7 @@ class Module
     /// <summary>
     /// Every context obtained here must be returned through ImmReleaseContext with the same window.
     /// </summary>
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -37,6 +40,7 @@ class Module
     HWND__* p0);
 
 
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -44,6 +48,7 @@ class Module
     unsafe public extern static int ImmSetCompositionWindow(
     HIMC__* p0, tagCOMPOSITIONFORM* p1);
 
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -51,6 +56,7 @@ class Module
     unsafe public extern static int ImmGetCompositionWindow(
     HIMC__* p0, tagCOMPOSITIONFORM* p1);
 
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -58,6 +64,7 @@ class Module
     unsafe public extern static int ImmSetOpenStatus(
     HIMC__* p0, int p1);
 
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]
@@ -68,6 +75,7 @@ class Module
     /// <summary>
     /// Returns the context that was associated before; passing null removes the association.
     /// </summary>
+    [DllImport("imm32.dll")]
     [MethodImpl(
     MethodImplOptions.Unmanaged |
     MethodImplOptions.PreserveSig)]

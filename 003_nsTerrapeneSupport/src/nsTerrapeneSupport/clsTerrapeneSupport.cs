@@ -135,14 +135,97 @@ namespace nsTerrapeneSupport
 
         }
 
-        public int recieveMessage(System.Windows.Forms.Message m)
+        const int WM_KEYFIRST = 0x0100, WM_KEYDOWN = 0x0100, WM_IME_KEYLAST = 0x010F;
+        const int WM_IME_STARTCOMPOSITION = 0x010D, WM_IME_ENDCOMPOSITION = 0x010E, WM_IME_COMPOSITION = 0x010F;
+        const uint GCS_COMPSTR = 0x0008, GCS_RESULTSTR = 0x0800, CFS_POINT = 0x0002;
+        const uint VK_RETURN = 0x0D, VK_PROCESSKEY = 0xE5;
+        const int ENTER_SCANCODE = 0x1C;
+
+        /*
+         * looks at every message the host receives
+         * 0 = not handled, 1 = handled (swallow it),
+         * 2 = handled, the host tells the movie to update its last caret position
+        */
+        unsafe public int recieveMessage(System.Windows.Forms.Message m)
         {
+
+            // Only keyboard and composition messages concern the input method; they also name
+            // the window that has the keyboard focus.
+            if (m.Msg < WM_KEYFIRST || m.Msg > WM_IME_KEYLAST)
+            {
+                return 0;
+            }
+
+            HWnd = (HWND__*)m.HWnd.ToPointer();
+            msg = m.Msg;
+            WParam = (uint)m.WParam.ToInt64();
+            LParam = (int)m.LParam.ToInt64();
+
+            if (msg == WM_KEYDOWN)
+            {
+
+                // While the input method composes, Enter arrives as VK_PROCESSKEY with Enter's
+                // scan code; a composition still held then is ended by this Enter.
+                if (WParam == VK_RETURN || (WParam == VK_PROCESSKEY && ((LParam >> 16) & 0xFF) == ENTER_SCANCODE))
+                {
+
+                    hIMC = Module.ImmGetContext(HWnd);
+                    if (Module.ImmGetCompositionStringW(hIMC, GCS_COMPSTR, null, 0) > 0)
+                    {
+                        bCompositionEndedViaEnter = 1;
+                    }
+                    Module.ImmReleaseContext(HWnd, hIMC);
+
+                }
+                return 0;
+
+            }
+
+            if (msg == WM_IME_STARTCOMPOSITION)
+            {
+
+                /* put the composition window after the text of the movie's text field */
+                hIMC = Module.ImmGetContext(HWnd);
+                tagCOMPOSITIONFORM cf = new tagCOMPOSITIONFORM();
+                Module.ImmGetCompositionWindow(hIMC, &cf);
+                cf.dwStyle = CFS_POINT;
+                cf.ptCurrentPos.x = textX + textWidth;
+                Module.ImmSetCompositionWindow(hIMC, &cf);
+                Module.ImmReleaseContext(HWnd, hIMC);
+                return 0;
+
+            }
+
+            if (msg == WM_IME_COMPOSITION)
+            {
+
+                /*
+                 * keep the composition; a finished one (result string) is swallowed so that its
+                 * characters reach the movie only through the composition string
+                */
+                uint index = (LParam & GCS_RESULTSTR) != 0 ? GCS_RESULTSTR : GCS_COMPSTR;
+                hIMC = Module.ImmGetContext(HWnd);
+                fixed (short* p = mainBuf.buf)
+                {
+                    int bytes = Module.ImmGetCompositionStringW(hIMC, index, p, (uint)sizeof(a));
+                    len = (short)(bytes > 0 ? bytes / 2 : 0);
+                }
+                Module.ImmReleaseContext(HWnd, hIMC);
+                return index == GCS_RESULTSTR ? 1 : 2;
+
+            }
+
+            if (msg == WM_IME_ENDCOMPOSITION)
+            {
+                return 2;
+            }
+
             return 0;
         }
 
-        public short getCompositionShortValue(short index)
+        unsafe public short getCompositionShortValue(short index)
         {
-            return 0;
+            return mainBuf.buf[index];
         }
 
         public void updateIMEWindowPosition(int x, int width)
