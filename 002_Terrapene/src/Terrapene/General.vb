@@ -80,8 +80,9 @@ Module General
     End Sub
 
     Public Sub startLogThread()
-        ' ShowDialog blocks the calling thread until the log window is closed.
-        TerrapeneForms.LogForm.ShowDialog()
+        ' Run blocks the calling thread until the log window is closed. ShowDialog would do the
+        ' same, but under Mono a modal loop disables the forms of every thread, the main window too.
+        Application.Run(TerrapeneForms.LogForm)
         TerrapeneForms.LogForm.WindowState = FormWindowState.Normal
     End Sub
 
