@@ -91,8 +91,10 @@ Partial Friend Class frmLog
     ''' updateLogText.
     ''' </summary>
     Public Sub addLog(ByVal entry As clsLogObj)
+        ' The line is made first: reading a cap the user is still typing raises its ValueChanged.
+        Dim line As String = formatLogLine(entry)
         objLog.Add(entry)
-        If isLevelShown(entry.getLogLevel) Then curLogText &= formatLogLine(entry)
+        If isLevelShown(entry.getLogLevel) Then curLogText &= line
     End Sub
 
     ''' <summary>
@@ -102,16 +104,18 @@ Partial Friend Class frmLog
     Private Sub refreshLog(ByVal showSeconds As Boolean)
         Dim entry As clsLogObj
         Dim logTime As Date
-        txtLog.Text = ""
-        curLogText = ""
+        Dim lines As String = ""
         For Each entry In objLog
             If isLevelShown(entry.getLogLevel) Then
                 ' The time is the text before the milliseconds, e.g. "7:40:31 PM" of "7:40:31 PM:123".
                 If Not showSeconds OrElse (entry.getDate.LastIndexOf(":") > 0 AndAlso Date.TryParse(entry.getDate.Substring(0, entry.getDate.LastIndexOf(":")), logTime) AndAlso Now.Subtract(logTime).TotalSeconds <= txtSeconds.Value) Then
-                    curLogText &= formatLogLine(entry)
+                    lines &= formatLogLine(entry)
                 End If
             End If
         Next
+        ' Set only now: reading a cap the user is still typing runs this again from inside the loop.
+        txtLog.Text = ""
+        curLogText = lines
         updateLogText()
     End Sub
 
