@@ -89,7 +89,8 @@ Public Class FileCommandTests
     Public Sub StringCommandsAnswerTheEditedText()
         Assert.Equal("abc", TerrapeneHost.Command("REMOVEGUIDS", "ab0E23639D-3C73-4969-8990-7369A4B8822D;c"))
         Assert.Equal("abc.txt", TerrapeneHost.Command("MAKEFILENAMEVALID", "a/b:c.txt"))
-        Assert.Equal("ab", TerrapeneHost.Command("GENERATEVALIDSTRING", "a" & ChrW(1) & "b"))
+        ' control characters and listed UTF-16 units (here the two halves of U+1D54A) go
+        Assert.Equal("ab", TerrapeneHost.Command("GENERATEVALIDSTRING", "a" & ChrW(1) & ChrW(&HD835) & ChrW(&HDD4A) & "b"))
         Assert.Equal("True|False", TerrapeneHost.Command("CONTAINSUNICODE", "café") & "|" & TerrapeneHost.Command("CONTAINSUNICODE", "cafe"))
 
         Directory.CreateDirectory(dir)

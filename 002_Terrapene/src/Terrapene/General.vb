@@ -910,7 +910,7 @@ Module General
         Dim strTmp As String
         Try
             For lngIndex = 1 To Len(str)
-                strTmp = Hex(Asc(Mid(str, lngIndex, 1)))
+                strTmp = Hex(AscW(Mid(str, lngIndex, 1)))
                 ' Hex gives no leading zero, so single-digit codes are padded to match the
                 ' two-digit table entries.
                 If Len(strTmp) = 1 Then strTmp = "0" & strTmp
