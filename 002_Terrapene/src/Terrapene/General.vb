@@ -499,8 +499,62 @@ Module General
         standardFileCheck(gStandardFileCheckXML, gStandardFileCheckURL)
     End Sub
 
-    ' Declaration until the standards issue writes it.
+    ''' <summary>
+    ''' xml lists the standards files, one child element each:
+    ''' &lt;File Filename="name on the server" LocalFilename="full local path" HashValue="SHA-1 hex"
+    ''' LanguageID="eng" CountryID="us"/&gt;. A file whose local copy is missing or has another hash
+    ''' is queued with its language's priority, the current language first, and downloaded from
+    ''' url. After each download the UI thread checks the level the loading screen waits for.
+    ''' </summary>
     Public Sub standardFileCheck(ByVal xml As String, ByVal url As String)
+        Dim fileNode As Chilkat.Xml
+        Try
+            Dim fileList As New Chilkat.Xml
+            fileList.LoadXml(xml)
+            Dim i As Integer
+            For i = 0 To fileList.NumChildren - 1
+                fileNode = fileList.GetChild(i)
+                If Not hashMatchesFile(fileNode.GetAttrValue("HashValue"), fileNode.GetAttrValue("LocalFilename")) Then
+                    gStandardsDownloadQueue.enqueue(fileNode, standardLanguagePriority(fileNode.GetAttrValue("LanguageID"), fileNode.GetAttrValue("CountryID")))
+                End If
+            Next
+            gStandardsDownloadQueue.prioritize(standardLanguagePriority(globalCurrentLanguageID, globalCurrentCountryID))
+
+            Do Until gStandardsDownloadQueue.isEmpty
+                fileNode = gStandardsDownloadQueue.dequeue
+                System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(fileNode.GetAttrValue("LocalFilename")))
+                DownloadStandardFile(url, fileNode.GetAttrValue("LocalFilename"), fileNode.GetAttrValue("Filename"))
+                TerrapeneForms.MainForm.Invoke(New MethodInvoker(AddressOf standardFileDownloaded))
+            Loop
+        Catch ex As System.Threading.ThreadAbortException
+        Catch ex As Exception
+            showErrorMessage(ex, createParameterObjectArray(xml, url), Nothing, 0)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The download queue priority of a language: its language menu index + 1, 0 for a file of no
+    ''' listed language.
+    ''' </summary>
+    Public Function standardLanguagePriority(ByVal languageID As String, ByVal countryID As String) As Integer
+        Dim i As Integer
+        For i = 0 To liLanguageEngine.GetNumberOfLanguages - 1
+            If liLanguageEngine.GetLanguageID(i) = languageID And liLanguageEngine.GetCountryID(i) = countryID Then Return i + 1
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Runs on the UI thread after each standards download. Once no file of the level that
+    ''' LanguageItem_Click waits for is left in the queue, the loading screen ends and the movie
+    ''' is told that the language has changed.
+    ''' </summary>
+    Public Sub standardFileDownloaded()
+        If gStandardsDownloadQueueWaitIndex <> 0 AndAlso gStandardsDownloadQueue.getNumItemsForPriorityLevel(gStandardsDownloadQueueWaitIndex) = 0 Then
+            gStandardsDownloadQueueWaitIndex = 0
+            TerrapeneForms.MainForm.endLoading("")
+            TerrapeneForms.MainForm.fsmenu("CHANGEDLANGUAGE")
+        End If
     End Sub
 
     Public Function hashMatchesFile(ByVal hashValue As String, ByVal Filename As String) As Boolean

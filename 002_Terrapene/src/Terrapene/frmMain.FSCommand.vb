@@ -47,6 +47,19 @@ Partial Friend Class frmMain
             ' updates
 
             ' standards
+            Case "LOADSTANDARDLANGUAGE"
+                a = splitFSArgs(e.args, 4, 1)
+                Dim standardNode As New Chilkat.Xml
+                standardNode.LoadXml(a(1))
+                gFlashStandardObject = a(2)
+                loadLanguageValuesForStandard(a(0), standardNode, a(2), CBool(a(3)))
+
+            Case "STANDARDFILECHECK"
+                a = splitFSArgs(e.args, 2, 0)
+                gStandardFileCheckXML = a(0)
+                gStandardFileCheckURL = a(1)
+                gStandardsFileCheckThread = New Threading.Thread(AddressOf standardFileCheckThreaded)
+                gStandardsFileCheckThread.Start()
 
             ' IME
 
