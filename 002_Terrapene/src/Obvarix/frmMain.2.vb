@@ -230,6 +230,8 @@ Partial Friend Class frmMain
 
                 ' Also load the new language name into the global variables
                 globalCurrentLanguageName = liLanguageEngine.GetLanguageName(mnuItem.Index)
+                ' The standards' engines hold the old language; they are set up anew when loaded.
+                liStandards.Clear()
 
                 ' bWasPaused is 1 only when the queue exists and holds items. A queue that is
                 ' Nothing counts as empty.
