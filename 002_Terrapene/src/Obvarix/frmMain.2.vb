@@ -393,8 +393,8 @@ Partial Friend Class frmMain
 	''' <summary>
 	''' Called by the splash timer (on the UI thread) once the splash time is up and mainThread has
 	''' ended: close the splash, apply the language texts, build the language menu, set the menus
-	''' for a start without a project and show the window. A tick already queued when the timer
-	''' stopped finds it disabled and does nothing.
+	''' for a start without a project, show the window and start the update check on a worker. A
+	''' tick already queued when the timer stopped finds it disabled and does nothing.
 	''' </summary>
 	Public Sub mainLoadFinished()
 		If Not splashTimer.Enabled Then Exit Sub
@@ -406,6 +406,7 @@ Partial Friend Class frmMain
 		BuildLanguageMenu()
 		MenuUpdate(False, 0, 0, 0, 0, 0, False, False)
 		Show()
+		If globalbCheckForUpdates Then Call New Thread(AddressOf CheckForUpdatesStartup).Start()
 	End Sub
 	Private Sub frmMain_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Under Option Strict Off, Cancel holds the Boolean as a Short. It is reset to 0 below, so

@@ -49,8 +49,20 @@ Friend Class frmAbout
 	Private Sub Image1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
 	End Sub
-    ' Declaration until the About box issue writes it.
+    ''' <summary>
+    ''' Texts from the language pack's About collection; the version line names the product and
+    ''' this program's version.
+    ''' </summary>
     Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_Title)
+        If globalIsSimulation Then Me.Text &= " - " & liLanguageEngine.GetListItem(clsLanguageClient.Form_About_Simulation)
+        lblVersion.Text = terrapeneTitle & " " & liLanguageEngine.GetListItem(clsLanguageClient.Form_About_lblVersion) & " " & Application.ProductVersion
+        lblCopyRight.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_lblCopyRight)
+        lblSerial.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_lblSerial)
+        txtCopyrightInfo.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_txtCopyrightInfo)
+        cmdOK.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_cmdOK)
+        cmdVersionCheck.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_cmdVersionCheck)
+        cmdSysInfo.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_About_cmdSysInfo)
     End Sub
 End Class
 End Namespace

@@ -45,6 +45,8 @@ Partial Friend Class frmMain
             ' reports
 
             ' updates
+            Case "CHECKFORUPDATES"
+                startCheckForUpdates()
 
             ' standards
 

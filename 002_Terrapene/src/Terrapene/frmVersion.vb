@@ -218,8 +218,38 @@ Public Class frmVersion
 
     End Function
 
-    ' Declaration until the About box issue writes it.
+    ''' <summary>
+    ''' Appends the operating system, computer system and processor as WMI reports them.
+    ''' </summary>
     Private Sub BuildSysInfo(ByRef sContent As String)
+        sContent += QuerySysInfo("Operating System", "Win32_OperatingSystem", Function(mo) _
+            "Operating System: " + mo("Caption").ToString() + vbCrLf + _
+            "Version: " + mo("Version").ToString() + " " + Convert.ToString(mo("CSDVersion")) + vbCrLf + _
+            "Computer name: " + mo("CSName").ToString() + vbCrLf + _
+            "Locale: " + mo("Locale").ToString() + vbCrLf)
+        sContent += QuerySysInfo("Computer System", "Win32_ComputerSystem", Function(mo) _
+            "System Type: " + mo("SystemType").ToString() + vbCrLf + _
+            "Total Physical Memory: " + formatSize(CLng(mo("TotalPhysicalMemory")), False) + vbCrLf)
+        sContent += QuerySysInfo("System Processor", "Win32_Processor", Function(mo) _
+            "Manufacturer: " + mo("Manufacturer").ToString() + vbCrLf + _
+            "Computer Processor: " + mo("Caption").ToString() + vbCrLf + _
+            "CPU Speed: " + formatSpeed(CLng(mo("MaxClockSpeed"))) + vbCrLf + _
+            "L2 Cache Size: " + formatSize(CLng(mo("L2CacheSize")), True) + vbCrLf)
     End Sub
+
+    ''' <summary>
+    ''' The heading, then the lines for each object of the WMI class. A query that fails (no WMI, as
+    ''' under Mono) leaves the heading without values.
+    ''' </summary>
+    Private Function QuerySysInfo(ByVal heading As String, ByVal wmiClass As String, ByVal lines As Func(Of ManagementObject, String)) As String
+        Dim sInfo As String = vbCrLf + heading + vbCrLf
+        Try
+            For Each mo As ManagementObject In New ManagementObjectSearcher("SELECT * FROM " + wmiClass).Get()
+                sInfo += lines(mo)
+            Next
+        Catch ex As Exception
+        End Try
+        Return sInfo
+    End Function
 End Class
 End Namespace
