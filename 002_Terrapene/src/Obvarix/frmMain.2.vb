@@ -2,18 +2,9 @@ Option Strict Off
 Option Explicit On
 Imports System.Threading
 Imports System.Runtime.InteropServices
-Namespace Obvarix
+Namespace Terrapene
 Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
-	''' <summary>
-	''' Every command, message and loading text in this form reaches the movie through SetVariable
-	''' on this control.
-	''' </summary>
-	Public WithEvents sf As AxShockwaveFlashObjects.AxShockwaveFlash
-    ''' <summary>
-    ''' Set by startCheckForUpdates. While it is True, no new update check starts.
-    ''' </summary>
-    Public bIsCheckingForUpdates As Boolean
 
     ''' <summary>
     ''' Menu commands reach the movie only as the value of its FSMENU variable. Each command is
@@ -198,8 +189,8 @@ Partial Friend Class frmMain
     ''' activated to bring it back in front.
     ''' </summary>
     Private Sub frmMain_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Enter
-        If ObvarixFormsClass.DownloadExecuteForm.Visible Then
-            ObvarixFormsClass.DownloadExecuteForm.Activate()
+        If TerrapeneFormsClass.DownloadExecuteForm.Visible Then
+            TerrapeneFormsClass.DownloadExecuteForm.Activate()
         End If
     End Sub
 
@@ -329,10 +320,20 @@ Partial Friend Class frmMain
 
 	End Function
 
-	Private WithEvents splashTimer As System.Timers.Timer
-	Dim totalSplashScreenTime As Integer 'length of the splash screen in milliseconds
-	Dim currentSplashScreenTime As Integer 'the amount of time the splash screen has been on
-	Dim timerInterval As Integer 'the amount of time between timer events
+	''' <summary>
+	''' Loads the language at that index of the engine's list and applies its texts; the choice is
+	''' kept under globalHKCUKey for the next start. False when the language or its texts fail.
+	''' </summary>
+	Private Function LoadValuesForALanguage(ByVal index As Integer) As Boolean
+		Try
+			If Not liLanguageEngine.ChangeLanguage(liLanguageEngine.GetLanguageID(index), liLanguageEngine.GetCountryID(index)) Then Return False
+			SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "LanguageID", liLanguageEngine.GetLanguageID(index))
+			SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "CountryID", liLanguageEngine.GetCountryID(index))
+			Return SetAllLanuageValues()
+		Catch ex As Exception
+			Return False
+		End Try
+	End Function
 
 	''' <summary>
 	''' Each tick adds timerInterval to currentSplashScreenTime. The first tick hides the main form
@@ -360,13 +361,14 @@ Partial Friend Class frmMain
 		fSplash.Show()
 
         ' MainForm must be set before thdMain starts, because the Shared startMainThread reaches
-        ' this form only through ObvarixFormsClass.MainForm.
-        ObvarixFormsClass.MainForm = Me
+        ' this form only through TerrapeneFormsClass.MainForm.
+        TerrapeneFormsClass.MainForm = Me
 
 		thdMain = New Thread(New ThreadStart(AddressOf startMainThread))
 		thdMain.Start()
 		' timerInterval is both the timer period in milliseconds and the step added on each tick.
 		splashTimer = New System.Timers.Timer(timerInterval)
+		splashTimer.SynchronizingObject = Me
 		splashTimer.Start()
 	End Sub
 	''' <summary>
@@ -375,10 +377,35 @@ Partial Friend Class frmMain
 	''' </summary>
 	Public Shared Sub startMainThread()
 
-        ObvarixFormsClass.MainForm.Hide()
-        ObvarixFormsClass.MainForm.Visible = False
-        ObvarixFormsClass.MainForm.mainThread()
+        TerrapeneFormsClass.MainForm.Hide()
+        TerrapeneFormsClass.MainForm.Visible = False
+        TerrapeneFormsClass.MainForm.mainThread()
 
+	End Sub
+	''' <summary>
+	''' The part of the load that runs on thdMain while the splash shows: the state the movie's
+	''' standards commands use. No window or movie call belongs here.
+	''' </summary>
+	Public Sub mainThread()
+		liStandards = New Hashtable
+		gStandardsDownloadQueue = New clsQueue
+	End Sub
+	''' <summary>
+	''' Called by the splash timer (on the UI thread) once the splash time is up and mainThread has
+	''' ended: close the splash, apply the language texts, build the language menu, set the menus
+	''' for a start without a project and show the window. A tick already queued when the timer
+	''' stopped finds it disabled and does nothing.
+	''' </summary>
+	Public Sub mainLoadFinished()
+		If Not splashTimer.Enabled Then Exit Sub
+		If Not splashOverride AndAlso fSplash IsNot Nothing Then
+			fSplash.Close()
+			fSplash = Nothing
+		End If
+		SetAllLanguageItems()
+		BuildLanguageMenu()
+		MenuUpdate(False, 0, 0, 0, 0, 0, False, False)
+		Show()
 	End Sub
 	Private Sub frmMain_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Under Option Strict Off, Cancel holds the Boolean as a Short. It is reset to 0 below, so
@@ -528,7 +555,7 @@ Partial Friend Class frmMain
         Call openWebPage("http://www.vendor.example/redirect/?page=auditor_resources", "1")
 
     End Sub
-    Public Sub mnuHelpMinedexCorporationWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpMinedexCorporationWebsite.Click
+    Public Sub mnuHelpMinedexCorporationWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpQuaneLioWebsite.Click
 
         Call openWebPage("http://www.vendor.example/redirect/?page=minedex", "1")
 
@@ -538,7 +565,7 @@ Partial Friend Class frmMain
 	    fsmenu("SHOWHELPWINDOW")
 
     End Sub
-    Public Sub mnuHelpObvarixWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpObvarixWebsite.Click
+    Public Sub mnuHelpObvarixWebsite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpTerrapeneWebsite.Click
 
         Call openWebPage("http://www.vendor.example/redirect/?page=home", "1")
 
@@ -843,13 +870,5 @@ Partial Friend Class frmMain
 	    fsmenu("CONNECTIONSCLEANUP")
 
     End Sub
-	''' <summary>
-	''' thdMain runs mainThread. The splash timer waits for it to end before finishing the load.
-	''' </summary>
-	Public thdMain As Thread
-	''' <summary>
-	''' While True, closing the window and mnuFileExit send no EXIT command.
-	''' </summary>
-	Public boolExiting As Boolean
 End Class
 End Namespace
