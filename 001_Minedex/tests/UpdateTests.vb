@@ -105,7 +105,7 @@ Public Class UpdateTests
             Sub()
                 Try
                     Dim request As HttpListenerContext = listener.GetContext()
-                    Dim body() As Byte = Text.Encoding.UTF8.GetBytes("<updates><update><title>Big</title><description/><version>2.0</version><product>" & Code & "</product><file>big.bin</file></update></updates>")
+                    Dim body() As Byte = Text.Encoding.UTF8.GetBytes("<updates><update><title>Big</title><description/><version>2.0</version><product>" & Code & "</product><file>big-" & port & ".bin</file></update></updates>")
                     request.Response.OutputStream.Write(body, 0, body.Length)
                     request.Response.Close()
                     request = listener.GetContext()
