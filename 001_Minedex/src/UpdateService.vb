@@ -75,6 +75,8 @@ Namespace UpdateService
             If m_installer Is Nothing Then Return
             RaiseEvent OnUpdateBegin()
             Try
+                ' A downloaded file is not executable on Unix until it is marked so.
+                If Path.DirectorySeparatorChar = "/"c Then Process.Start("chmod", "+x """ & m_installer & """").WaitForExit()
                 Process.Start(m_installer).WaitForExit()
             Catch ex As Exception
                 m_error = ex.Message
