@@ -72,5 +72,76 @@ Friend Class frmCreatePackage
             e.Cancel = True
         End If
     End Sub
+    ''' <summary>
+    ''' Writes the package to filename (password-protected when password is set): projects.txml
+    ''' with the project and its processes nested under their parents, documents\documents.txml
+    ''' with each document file in documents\&lt;new folder&gt;\, and customStandardsXMLString as
+    ''' standards.txml. The project's data are read from the folder mServerURL, laid out as an
+    ''' offline import leaves it (projects.txml with flat processes naming their ParentProcessID,
+    ''' documents\documents.txml with links relative to the folder); offlineprojectid, else
+    ''' mProjectID, picks the project. Result: globalCreatePackageErrorNumber 0 (written, path in
+    ''' globalPackagePath) or 1; then the dialog closes.
+    ''' </summary>
+    Public Sub CreatePackage()
+        Dim staging As String = System.IO.Path.GetTempPath() & System.Guid.NewGuid().ToString() & strDirSep
+        Try
+            globalCreatePackageErrorNumber = 1
+            Dim source As String = mServerURL
+            If Not source.EndsWith(strDirSep) Then source &= strDirSep
+            Dim projectID As String = If(offlineprojectid <> "", offlineprojectid, mProjectID)
+
+            lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_status_Process)
+            Dim projects As New Chilkat.Xml
+            projects.LoadXmlFile(source & "projects.txml")
+            Dim project As Chilkat.Xml = projects.SearchForAttribute(Nothing, "Project", "ProjectID", projectID)
+            Dim processes As New System.Collections.Generic.List(Of Chilkat.Xml)
+            For i As Integer = 0 To project.NumChildrenHavingTag("Process") - 1
+                processes.Add(project.GetNthChildWithTag("Process", i))
+            Next
+            For Each process As Chilkat.Xml In processes
+                Dim parent As Chilkat.Xml = project.SearchForAttribute(Nothing, "Process", "ProcessID", process.GetAttrValue("ParentProcessID"))
+                If parent IsNot Nothing Then
+                    process.RemoveFromTree()
+                    parent.AddChildTree(process)
+                End If
+            Next
+            Dim package As New Chilkat.Xml
+            package.LoadXml("<Projects />")
+            package.AddChildTree(project)
+            saveString(staging & "projects.txml", package.GetXml())
+            If customStandardsXMLString <> "" Then saveString(staging & "standards.txml", customStandardsXMLString)
+
+            lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_Status_Copy)
+            Dim documents As New Chilkat.Xml
+            documents.LoadXmlFile(source & "documents" & strDirSep & "documents.txml")
+            For i As Integer = 0 To documents.NumChildrenHavingTag("Document") - 1
+                Dim document As Chilkat.Xml = documents.GetNthChildWithTag("Document", i)
+                Dim link As String = UrlDecode(document.GetAttrValue("DocumentLink"))
+                ' A folder of its own per document: the import matches a file in a sub-folder by
+                ' the folder's name.
+                Dim newLink As String = "documents" & strDirSep & System.Guid.NewGuid().ToString() & strDirSep & System.IO.Path.GetFileName(link)
+                copyFile(source & link, staging & newLink)
+                document.UpdateAttribute("DocumentLink", URLEncode(newLink))
+            Next
+            saveString(staging & "documents" & strDirSep & "documents.txml", documents.GetXml())
+
+            lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_Status_Finalize)
+            deleteFile(filename)
+            ckzip.NewZip(filename)
+            ckzip.SetPassword(password)
+            ckzip.AppendFromDir = staging
+            ckzip.AppendFiles("*", True)
+            If ckzip.WriteZipAndClose() Then
+                globalCreatePackageErrorNumber = 0
+                globalPackagePath = filename
+            End If
+        Catch ex As Exception
+            showErrorMessage(ex, createParameterObjectArray(mProjectID, mServerURL, filename, offlineprojectid))
+        Finally
+            deleteFolder(staging)
+            packageCreateFinished = True
+            Me.BeginInvoke(New MethodInvoker(AddressOf Close))
+        End Try
+    End Sub
 End Class
 End Namespace

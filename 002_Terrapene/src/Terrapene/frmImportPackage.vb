@@ -357,5 +357,88 @@ ERR_CHECKIFVALIDPACKAGE:
 			e.Cancel = True
 		End If
 	End Sub
+	''' <summary>
+	''' Imports the package into the offline folder mPostPage: extracts it (extractZipToFolder),
+	''' gives the project and its processes new IDs, flattens the processes (each names its
+	''' ParentProcessID) and writes them as projects.txml there; documents.txml follows the new
+	''' process IDs, and a document whose name and content are already there is kept once.
+	''' Extraction failures go in the document error report (GETDOCUMENTERRORS). Result in
+	''' globalImportPackageErrorNumber: 0 imported, else the extraction code of gFailedFilename.
+	''' </summary>
+	Public Sub ImportPackageOffline()
+		Try
+			Dim destination As String = mPostPage
+			If Not destination.EndsWith(strDirSep) Then destination &= strDirSep
+			mIDNew = New Scripting.Dictionary
+			UpdateProjectName()
+			initDocumentErrorReport(4, fileName)
+			documentErrorXML.UpdateAttribute("ProjectName", projectName)
+			Dim result As Object = extractZipToFolder(ckzip, destination)
+			If result Is Nothing Then result = 5
+			If result <> 1 Then
+				globalImportPackageErrorNumber = result
+				Exit Sub
+			End If
+
+			Dim package As New Chilkat.Xml
+			package.LoadXml(contentInflate(ckzip.GetEntryByName("projects.txml")))
+			Dim project As Chilkat.Xml = package.FirstChild
+			ReID(project, "ProjectID")
+			project.UpdateAttribute("ProjectName", projectName)
+			Dim flat As New Chilkat.Xml
+			Do While project.NumChildrenHavingTag("Process") > 0
+				FlattenProcess(project.GetChildWithTag("Process"), flat, "")
+			Loop
+			Do While flat.NumChildren > 0
+				Dim process As Chilkat.Xml = flat.GetChild(0)
+				process.RemoveFromTree()
+				ReID(process, "ProcessID")
+				If process.GetAttrValue("ParentProcessID") IsNot Nothing Then ReID(process, "ParentProcessID")
+				project.AddChildTree(process)
+			Loop
+			saveString(destination & "projects.txml", package.GetXml())
+
+			Dim documentsFile As String = destination & "documents" & strDirSep & "documents.txml"
+			Dim documents As New Chilkat.Xml
+			documents.LoadXmlFile(documentsFile)
+			Dim hashes As New HashInfo
+			For i As Integer = 0 To documents.NumChildrenHavingTag("Document") - 1
+				Dim document As Chilkat.Xml = documents.GetNthChildWithTag("Document", i)
+				ReID(document, "fkProcessID")
+				Dim file As String = destination & UrlDecode(document.GetAttrValue("DocumentLink"))
+				If hashes.fileExists(file) Then
+					deleteFile(file)
+					document.UpdateAttribute("DocumentLink", hashes.getCurrentLink())
+				Else
+					hashes.addFile(file, document.GetAttrValue("DocumentLink"))
+				End If
+			Next
+			saveString(documentsFile, documents.GetXml())
+			globalImportPackageErrorNumber = 0
+		Catch ex As Exception
+			globalImportPackageErrorNumber = 5
+			showErrorMessage(ex, createParameterObjectArray(fileName, mPostPage))
+		Finally
+			' Closed once this thread has ended, as Closing waits for it while an error is pending.
+			Me.BeginInvoke(New MethodInvoker(Sub()
+				importThread.Join()
+				Close()
+			End Sub))
+		End Try
+	End Sub
+
+	''' <summary>
+	''' A new GUID for an ID of the package, the same one each time the ID comes again, so that
+	''' references (ParentProcessID, fkProcessID) follow their process. "" stays "".
+	''' </summary>
+	Private Function NewID(ByVal oldID As String) As String
+		If oldID = "" Then Return oldID
+		Dim index As Integer = Array.IndexOf(mIDNew.Keys, oldID)
+		If index = -1 Then
+			mIDNew.Add(oldID, System.Guid.NewGuid().ToString())
+			index = mIDNew.Count - 1
+		End If
+		Return mIDNew.Items(index)
+	End Function
 End Class
 End Namespace
