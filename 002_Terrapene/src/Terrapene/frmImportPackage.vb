@@ -43,7 +43,8 @@ Partial Friend Class frmImportPackage
             Dim zippass As Boolean = True : zippass = ckzip.OpenZip(fileName) 'Try to open zipfile without password. If it fails due to it being password protected it will be retried with password below
             If zippass = False And ckzip.LastErrorText.IndexOf("password") <> -1 Then
                 ckzip.SetPassword(filePassword)
-                ckzip.OpenZip(fileName)
+                ' A wrong password ends here with result 2, not as an invalid package.
+                If Not ckzip.OpenZip(fileName) Then globalImportPackageErrorNumber = 2 : Me.Close() : Exit Sub
             ElseIf zippass = True And ckzip.Encryption <> 0 And filePassword <> "" Then
                 ckzip.SetPassword(filePassword)
             End If
@@ -55,6 +56,7 @@ Partial Friend Class frmImportPackage
                 importThread.Start()
             Else
                 MsgBox(liLanguageEngine.GetListItem("77134b88-f993-4717-9925-11f01c82634a"))
+                globalImportPackageErrorNumber = 6
                 Me.Close()
 			End If
 		Catch ex As Exception
@@ -350,7 +352,7 @@ ERR_CHECKIFVALIDPACKAGE:
 		' Closing goes ahead when no import error is pending, no thread exists or it has finished,
 		' or overrideClose is set. Only then is the thread aborted and ckzip disposed.
 		If globalImportPackageErrorNumber = 0 OrElse importThread Is Nothing OrElse Not importThread.IsAlive OrElse overrideClose Then
-			abortThread(importThread)
+			If importThread IsNot Nothing Then abortThread(importThread)
 			e.Cancel = False
 			ckzip.Dispose()
 		Else 'Error number indicates all is not well and we should wait until user clicks ok. Unresumed threads won't die properly.
@@ -363,7 +365,8 @@ ERR_CHECKIFVALIDPACKAGE:
 	''' ParentProcessID) and writes them as projects.txml there; documents.txml follows the new
 	''' process IDs, and a document whose name and content are already there is kept once.
 	''' Extraction failures go in the document error report (GETDOCUMENTERRORS). Result in
-	''' globalImportPackageErrorNumber: 0 imported, else the extraction code of gFailedFilename.
+	''' globalImportPackageErrorNumber: 0 imported, else the extraction code of gFailedFilename
+	''' (Load gives 2 for a wrong password, 6 for a file that is not a package).
 	''' </summary>
 	Public Sub ImportPackageOffline()
 		Try
