@@ -39,8 +39,38 @@ Partial Friend Class frmMain
             ' files
 
             ' packages
+            Case "CHECKFILEENCRYPTION"
+                a = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(checkFileEncryption(a(0), a(1))))
+
+            Case "IMPORTPROCESSFILE"
+                a = splitFSArgs(e.args, 2)
+                Dim processFileXML As String = ""
+                sf.SetVariable("FSReturnValue", CStr(importProcessFile(a(0), processFileXML, If(a(1), ""))))
+                sf.SetVariable("FSReturnData", processFileXML)
+
+            Case "CREATEPACKAGE"
+                a = splitFSArgs(e.args, 6, 4)
+                TerrapeneForms.FormInitialize(TerrapeneForms.CreatePackageForm)
+                With TerrapeneForms.CreatePackageForm
+                    .mProjectID = a(0) : .mServerURL = a(1) : .filename = a(2) : .password = a(3)
+                    .customStandardsXMLString = a(4) : .offlineprojectid = If(a(5), "")
+                    .ShowDialog() : .Hide() : .Close()
+                End With
+                sf.SetVariable("FSReturnValue", CStr(globalCreatePackageErrorNumber))
+
+            Case "IMPORTPACKAGE"
+                a = splitFSArgs(e.args, 5)
+                TerrapeneForms.FormInitialize(TerrapeneForms.ImportPackageForm)
+                With TerrapeneForms.ImportPackageForm
+                    .mPostPage = a(0) : .projectName = a(1) : .mUserID = a(2) : .fileName = a(3) : .filePassword = If(a(4), "")
+                    .ShowDialog() : .Hide() : .Close()
+                End With
+                sf.SetVariable("FSReturnValue", CStr(globalImportPackageErrorNumber))
 
             ' documents
+            Case "GETDOCUMENTERRORS"
+                sf.SetVariable("FSReturnValue", If(documentErrorXML Is Nothing, "", documentErrorXML.GetXml()))
 
             ' reports
 
