@@ -75,6 +75,8 @@ Partial Friend Class frmMain
             ' reports
 
             ' updates
+            Case "CHECKFORUPDATES"
+                startCheckForUpdates()
 
             ' standards
 
