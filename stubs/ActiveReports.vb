@@ -28,6 +28,7 @@ Namespace DataDynamics.ActiveReports
 
     Public Enum GroupKeepTogether
         None
+        FirstDetail
         All
     End Enum
 

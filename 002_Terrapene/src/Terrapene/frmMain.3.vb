@@ -293,6 +293,31 @@ Partial Friend Class frmMain
     End Sub
 
 
+    ''' <summary>
+    ''' The clause-usage XML already has the report's shape (Criteria, Process with its
+    ''' summaries, StandardSummary under the root), so it is loaded as it comes.
+    ''' </summary>
+    Sub OpenClauseUsageReport(ByRef xmldata As String)
+        Try
+            Dim rpt As arClauseUsage
+            rpt = New arClauseUsage
+
+            DirectCast(rpt.DataSource, DataDynamics.ActiveReports.DataSources.XMLDataSource).LoadXML(xmldata)
+            rpt.Run()
+
+            TerrapeneFormsClass.ReportForm.arvMain.Document = rpt.Document
+            TerrapeneFormsClass.ReportForm.Show()
+            GC.Collect()
+
+        Catch ex As Exception
+
+            showErrorMessage(ex, _
+                             createParameterObjectArray(New Object() {xmldata}), _
+                             Nothing, _
+                             0)
+        End Try
+    End Sub
+
     Sub OpenDocumentErrorReport(ByRef xmldata As String)
         Try
             Dim xml As Chilkat.Xml

@@ -242,5 +242,13 @@ Module mLanguageAssignment
         frm.btnOK.Text = liLanguageEngine.GetListItem("7a54e9b0-6022-4cab-951b-65dce486a7b9")
 
     End Sub
+
+    Sub SetFormReportViewerLanguageValues(ByVal frm As frmReportViewer)
+
+        frm.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_ReportViewer_Title)
+        frm.cmdPDF.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_ReportViewer_PDFButton)
+        frm.tipPDF.SetToolTip(frm.cmdPDF, liLanguageEngine.GetListItem(clsLanguageClient.Form_ReportViewer_PDFToolTip))
+
+    End Sub
 End Module
 End Namespace
