@@ -1,4 +1,3 @@
-Imports System.Runtime.InteropServices.UCOMIPersistFile
 Imports System.Data.OleDb
 Imports System.Drawing
 Imports System.Windows.Forms
