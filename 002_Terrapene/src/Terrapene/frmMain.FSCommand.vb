@@ -43,6 +43,11 @@ Partial Friend Class frmMain
             ' documents
 
             ' reports
+            Case "OPENREPORT"
+                OpenReport(e.args)
+
+            Case "OPENANNOTATIONSREPORT"
+                OpenAnnotationsReport(e.args)
 
             ' updates
 
