@@ -475,6 +475,12 @@ Namespace DataDynamics.ActiveReports.Viewer
                 Text = String.Join(vbCrLf & New String("="c, 60) & vbCrLf, pages.ToArray())
             End Set
         End Property
+
+        ''' <summary>Shows the report from its top, nothing selected.</summary>
+        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+            MyBase.OnGotFocus(e)
+            [Select](0, 0)
+        End Sub
     End Class
 
 End Namespace
