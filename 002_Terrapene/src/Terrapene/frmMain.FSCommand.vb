@@ -73,6 +73,11 @@ Partial Friend Class frmMain
                 sf.SetVariable("FSReturnValue", If(documentErrorXML Is Nothing, "", documentErrorXML.GetXml()))
 
             ' reports
+            Case "OPENREPORT"
+                OpenReport(e.args)
+
+            Case "OPENANNOTATIONSREPORT"
+                OpenAnnotationsReport(e.args)
 
             ' updates
             Case "CHECKFORUPDATES"
