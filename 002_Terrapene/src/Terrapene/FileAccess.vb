@@ -336,6 +336,7 @@ Module FileAccess
         Catch ex As Exception
 
             showErrorMessage(ex, createParameterObjectArray(Filename), Nothing, 0)
+            Return 4
         End Try
 
     End Function
@@ -744,7 +745,7 @@ Module FileAccess
         Catch ex1 As System.Threading.ThreadAbortException
 
         Catch ex As Exception
-            Return (1)
+            Return (0)
         Finally
 
             If Not (fs Is Nothing) Then
@@ -783,7 +784,7 @@ Module FileAccess
         Catch ex1 As System.Threading.ThreadAbortException
 
         Catch ex As Exception
-            Return (1)
+            Return (0)
         Finally
 
             If Not (fs Is Nothing) Then

@@ -81,8 +81,59 @@ Public Class frmImportDocuments
 
     End Sub
     Public WithEvents ckzip As Chilkat.Zip
-    ' Declaration until the server documents issue writes the worker.
+
+    ''' <summary>
+    ''' The worker. documentString lists the documents as Document rows (as in a package's
+    ''' documents.txml) under one root, each DocumentLink the url-encoded path of a local file.
+    ''' Each gets a DocumentID (a new GUID unless it has one). Online it is uploaded to ServerPath,
+    ''' the upload URL, by uploadFile; offline it is copied to ServerPath\DocumentIDile name and
+    ''' DocumentLink points at the copy. importDocumentsXMLString hands back the list, each Document
+    ''' with DocumentID, NumParts (128 KiB parts, as uploaded) and ErrorType (uploadFile's codes: 0
+    ''' imported, 1 missing, 2 larger than maxUpload, 3 empty, 4 failed, 5 cancelled).
+    ''' </summary>
     Public Sub importDocuments()
+        Dim xmlDocuments As New Xml.XmlDocument
+        Dim documentPath, documentID, copyPath As String
+        Dim result As Integer
+        Try
+            importDocumentsXMLString = ""
+            lblStatus.Text = liLanguageEngine.GetListItem("766749c5-5799-4de7-9263-0399c374d0b6")
+            xmlDocuments.LoadXml(documentString)
+            Dim documentNodes As Xml.XmlNodeList = xmlDocuments.DocumentElement.SelectNodes("Document")
+            For Each documentNode As Xml.XmlElement In documentNodes
+                documentPath = UrlDecode(documentNode.GetAttribute("DocumentLink"))
+                documentID = documentNode.GetAttribute("DocumentID")
+                If documentID = "" Then documentID = Guid.NewGuid.ToString
+                lblStatus.Text = liLanguageEngine.GetListItem("c966a8b0-425f-4ee1-a450-824cd4842618") & " " & UrlDecode(documentNode.GetAttribute("Title"))
+                If Not IO.File.Exists(documentPath) Then
+                    result = 1
+                ElseIf globalIsOnline Then
+                    lblStatus.Text = liLanguageEngine.GetListItem("556dd8af-ae77-465f-9c43-2254e237be94") & " " & IO.Path.GetFileName(documentPath)
+                    ' uploadFile shows the upload dialog, so it runs on the UI thread.
+                    result = CInt(Invoke(New Func(Of Integer)(Function() uploadFile(documentID, documentPath, ServerPath, CStr(maxUpload)))))
+                Else
+                    lblStatus.Text = liLanguageEngine.GetListItem("41c9d07b-693a-4bcf-9836-3b83f19b5562") & " " & IO.Path.GetFileName(documentPath)
+                    copyPath = IO.Path.Combine(IO.Path.Combine(ServerPath, documentID), IO.Path.GetFileName(documentPath))
+                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(copyPath))
+                    IO.File.Copy(documentPath, copyPath, True)
+                    documentNode.SetAttribute("DocumentLink", URLEncode(copyPath))
+                    result = 0
+                End If
+                If result <> 0 Then lblStatus.Text = liLanguageEngine.GetListItem("bb641b6b-fb3f-43c5-bc6e-5d83794b653d") & " " & IO.Path.GetFileName(documentPath)
+                documentNode.SetAttribute("DocumentID", documentID)
+                documentNode.SetAttribute("NumParts", If(result = 0, CStr(Math.Ceiling(FileLen(documentPath) / (128 * 1024))), "0"))
+                documentNode.SetAttribute("ErrorType", CStr(result))
+                updateProgress(CInt(pb.Maximum / documentNodes.Count))
+            Next
+            importDocumentsXMLString = xmlDocuments.OuterXml
+            importFinished = True
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+        Catch ex As Threading.ThreadAbortException
+        Catch ex As Exception
+            showErrorMessage(ex, createParameterObjectArray(), Nothing, 0)
+            importFinished = True
+            Me.DialogResult = Windows.Forms.DialogResult.Abort
+        End Try
     End Sub
 End Class
 End Namespace

@@ -41,6 +41,31 @@ Partial Friend Class frmMain
             ' packages
 
             ' documents
+            Case "UPLOADFILE"
+                a = splitFSArgs(e.args, 4)
+                sf.SetVariable("FSReturnValue", CStr(uploadFile(a(0), a(1), a(2), If(a(3), "536870912"))))
+
+            Case "FILEVIEW"
+                a = splitFSArgs(e.args, 6)
+                sf.SetVariable("FSReturnValue", CStr(fileView(a(0), a(1), a(2), CInt(a(3)), CLng(a(4)), CBool(a(5)))))
+
+            Case "DOWNLOADEXECUTE"
+                a = splitFSArgs(e.args, 3)
+                globalExecutedDocID = a(0)
+                globalExecutedFile = a(1)
+                globalExecutedUploadURL = a(2)
+                Me.Enabled = False
+                TerrapeneForms.DownloadExecuteForm.Show()
+
+            Case "IMPORTDOCUMENTS"
+                a = splitFSArgs(e.args, 3, 0)
+                TerrapeneForms.FormInitialize(TerrapeneForms.ImportDocumentsForm)
+                TerrapeneForms.ImportDocumentsForm.documentString = a(0)
+                TerrapeneForms.ImportDocumentsForm.ServerPath = a(1)
+                TerrapeneForms.ImportDocumentsForm.maxUpload = CLng(If(a(2), "536870912"))
+                TerrapeneForms.ImportDocumentsForm.ShowDialog()
+                sf.SetVariable("FSReturnValue", importDocumentsXMLString)
+
 
             ' reports
 
