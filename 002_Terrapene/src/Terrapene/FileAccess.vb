@@ -272,7 +272,7 @@ Module FileAccess
 
     ''' <summary>
     ''' Return codes: 0 uploaded, 1 file missing, 2 larger than maxUpload, 3 empty file, 4 dialog
-    ''' closed with another result, 5 cancelled. maxUpload is a byte count: the default 536870912 is
+    ''' closed with another result or an error, 5 cancelled. maxUpload is a byte count: the default 536870912 is
     ''' 512 MiB, and "-1" removes the limit.
     ''' </summary>
     Public Function uploadFile(ByRef docid As String, ByRef Filename As String, ByRef strURL As String, Optional ByVal maxUpload As String = "536870912") As Integer
@@ -674,8 +674,8 @@ Module FileAccess
 
     ''' <summary>
     ''' Returns 1 when all parts were written and the file is non-empty. Returns 0 when a part came
-    ''' back empty or the file ended up empty. localFilename is ByRef and receives the name actually
-    ''' used.
+    ''' back empty, a request failed or the file ended up empty. localFilename is ByRef and receives
+    ''' the name actually used.
     ''' </summary>
     Public Function DownloadDocumentToFile(ByVal URL As String, ByRef localFilename As String, ByVal documentID As String, ByVal NumParts As Integer, Optional ByVal progressControl As Terrapene.mkccontrols.windows.forms.control.evnora_ProgressBar = Nothing, Optional ByVal progressIncrement As Integer = 0) As Integer
         Dim contents() As Byte
