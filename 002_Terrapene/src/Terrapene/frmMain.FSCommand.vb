@@ -151,14 +151,89 @@ Partial Friend Class frmMain
 
 
             ' packages
+            Case "CHECKFILEENCRYPTION"
+                a = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(checkFileEncryption(a(0), a(1))))
+
+            Case "IMPORTPROCESSFILE"
+                a = splitFSArgs(e.args, 2)
+                Dim processFileXML As String = ""
+                sf.SetVariable("FSReturnValue", CStr(importProcessFile(a(0), processFileXML, If(a(1), ""))))
+                sf.SetVariable("FSReturnData", processFileXML)
+
+            Case "CREATEPACKAGE"
+                a = splitFSArgs(e.args, 6, 4)
+                TerrapeneForms.FormInitialize(TerrapeneForms.CreatePackageForm)
+                With TerrapeneForms.CreatePackageForm
+                    .mProjectID = a(0) : .mServerURL = a(1) : .filename = a(2) : .password = a(3)
+                    .customStandardsXMLString = a(4) : .offlineprojectid = If(a(5), "")
+                    .ShowDialog() : .Hide() : .Close()
+                End With
+                sf.SetVariable("FSReturnValue", CStr(globalCreatePackageErrorNumber))
+
+            Case "IMPORTPACKAGE"
+                a = splitFSArgs(e.args, 5)
+                TerrapeneForms.FormInitialize(TerrapeneForms.ImportPackageForm)
+                With TerrapeneForms.ImportPackageForm
+                    .mPostPage = a(0) : .projectName = a(1) : .mUserID = a(2) : .fileName = a(3) : .filePassword = If(a(4), "")
+                    .ShowDialog() : .Hide() : .Close()
+                End With
+                sf.SetVariable("FSReturnValue", CStr(globalImportPackageErrorNumber))
 
             ' documents
+            Case "UPLOADFILE"
+                a = splitFSArgs(e.args, 4)
+                sf.SetVariable("FSReturnValue", CStr(uploadFile(a(0), a(1), a(2), If(a(3), "536870912"))))
+
+            Case "FILEVIEW"
+                a = splitFSArgs(e.args, 6)
+                sf.SetVariable("FSReturnValue", CStr(fileView(a(0), a(1), a(2), CInt(a(3)), CLng(a(4)), CBool(a(5)))))
+
+            Case "DOWNLOADEXECUTE"
+                a = splitFSArgs(e.args, 3)
+                globalExecutedDocID = a(0)
+                globalExecutedFile = a(1)
+                globalExecutedUploadURL = a(2)
+                Me.Enabled = False
+                TerrapeneForms.DownloadExecuteForm.Show()
+
+            Case "IMPORTDOCUMENTS"
+                a = splitFSArgs(e.args, 3, 0)
+                TerrapeneForms.FormInitialize(TerrapeneForms.ImportDocumentsForm)
+                With TerrapeneForms.ImportDocumentsForm
+                    .documentString = a(0) : .ServerPath = a(1) : .maxUpload = CLng(If(a(2), "536870912"))
+                    .ShowDialog() : .Hide() : .Close()
+                End With
+                sf.SetVariable("FSReturnValue", importDocumentsXMLString)
+
+            Case "GETDOCUMENTERRORS"
+                sf.SetVariable("FSReturnValue", If(documentErrorXML Is Nothing, "", documentErrorXML.GetXml()))
 
             ' reports
+            Case "OPENREPORT"
+                OpenReport(e.args)
+
+            Case "OPENANNOTATIONSREPORT"
+                OpenAnnotationsReport(e.args)
 
             ' updates
+            Case "CHECKFORUPDATES"
+                startCheckForUpdates()
 
             ' standards
+            Case "LOADSTANDARDLANGUAGE"
+                a = splitFSArgs(e.args, 4, 1)
+                Dim standardNode As New Chilkat.Xml
+                standardNode.LoadXml(a(1))
+                gFlashStandardObject = a(2)
+                loadLanguageValuesForStandard(a(0), standardNode, a(2), CBool(a(3)))
+
+            Case "STANDARDFILECHECK"
+                a = splitFSArgs(e.args, 2, 0)
+                gStandardFileCheckXML = a(0)
+                gStandardFileCheckURL = a(1)
+                gStandardsFileCheckThread = New Threading.Thread(AddressOf standardFileCheckThreaded)
+                gStandardsFileCheckThread.Start()
 
             ' IME
             Case "UPDATEIMEPOSITION"
