@@ -44,10 +44,11 @@ Public Class WindowCommandTests
         Dim sf As AxShockwaveFlashObjects.AxShockwaveFlash = TerrapeneHost.Start().sf
         Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(globalHKCUKey & "\Window")
         Dim savedTop As Object = key.GetValue("LogTop"), savedLeft As Object = key.GetValue("LogLeft")
+        Dim lf As frmLog = Nothing
         Try
             key.SetValue("LogTop", 120) : key.SetValue("LogLeft", 140)
             TerrapeneHost.Command("SHOWLOG")
-            Dim lf As frmLog = TerrapeneFormsClass.LogForm
+            lf = TerrapeneFormsClass.LogForm
             Assert.True(WaitFor(Function() lf.Visible AndAlso lf.IsHandleCreated))
             Dim shown As Func(Of String) = Function() CStr(lf.Invoke(Function() lf.txtLog.Text)).Trim()
             ' (Mono may first report where the window was made, before Load moved it)
@@ -90,7 +91,7 @@ Public Class WindowCommandTests
             Assert.True(WaitFor(Function() Not logThread.IsAlive))
             Assert.Equal("200|140", key.GetValue("LogTop") & "|" & key.GetValue("LogLeft"))
         Finally
-            If logThread IsNot Nothing AndAlso logThread.IsAlive Then TerrapeneFormsClass.LogForm.Invoke(Sub() TerrapeneFormsClass.LogForm.Close())
+            If lf IsNot Nothing AndAlso lf.IsHandleCreated AndAlso lf.Visible Then lf.Invoke(Sub() lf.Close())
             If savedTop Is Nothing Then key.DeleteValue("LogTop", False) Else key.SetValue("LogTop", savedTop)
             If savedLeft Is Nothing Then key.DeleteValue("LogLeft", False) Else key.SetValue("LogLeft", savedLeft)
         End Try
