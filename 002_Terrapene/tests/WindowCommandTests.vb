@@ -47,6 +47,14 @@ Public Class WindowCommandTests
         Dim lf As frmLog = Nothing
         Try
             key.SetValue("LogTop", 120) : key.SetValue("LogLeft", 140)
+            ' the movie's entries are set first: under Mono a list scrolling on one window thread
+            ' while another pumps can hang both
+            Dim recent As String = Now.ToString("h:mm:ss tt") & ":000", old As String = Now.AddMinutes(-5).ToString("h:mm:ss tt") & ":000"
+            For Each entry As String() In {New String() {"map loaded", "1", recent}, New String() {"box clicked", "3", old}}
+                Dim n As String = "_root.logObj." & If(entry(0) = "map loaded", "0", "1") & "."
+                sf.SetVariable(n & "logValue", entry(0)) : sf.SetVariable(n & "logLevel", entry(1)) : sf.SetVariable(n & "timestamp", entry(2))
+            Next
+            sf.SetVariable("_root.logObj.length", "2")
             TerrapeneHost.Command("SHOWLOG")
             lf = TerrapeneFormsClass.LogForm
             Assert.True(WaitFor(Function() lf.Visible AndAlso lf.IsHandleCreated))
@@ -55,12 +63,6 @@ Public Class WindowCommandTests
             Assert.True(WaitFor(Function() CStr(lf.Invoke(Function() lf.Top & "|" & lf.Left)) = "120|140"))
 
             TerrapeneHost.Command("LOG", "movie says hello|0")
-            Dim recent As String = Now.ToString("h:mm:ss tt") & ":000", old As String = Now.AddMinutes(-5).ToString("h:mm:ss tt") & ":000"
-            For Each entry As String() In {New String() {"map loaded", "1", recent}, New String() {"box clicked", "3", old}}
-                Dim n As String = "_root.logObj." & If(entry(0) = "map loaded", "0", "1") & "."
-                sf.SetVariable(n & "logValue", entry(0)) : sf.SetVariable(n & "logLevel", entry(1)) : sf.SetVariable(n & "timestamp", entry(2))
-            Next
-            sf.SetVariable("_root.logObj.length", "2")
             TerrapeneHost.Command("UPDATELOG")
             Assert.Contains("[5] VB: FSCOMMAND ""LOG""", shown())
             Assert.Contains("[0] movie says hello", shown())
