@@ -80,8 +80,9 @@ Module General
     End Sub
 
     Public Sub startLogThread()
-        ' ShowDialog blocks the calling thread until the log window is closed.
-        TerrapeneForms.LogForm.ShowDialog()
+        ' Run blocks the calling thread until the log window is closed. ShowDialog would do the
+        ' same, but under Mono a modal loop disables the forms of every thread, the main window too.
+        Application.Run(TerrapeneForms.LogForm)
         TerrapeneForms.LogForm.WindowState = FormWindowState.Normal
     End Sub
 
@@ -963,7 +964,7 @@ Module General
         Dim strTmp As String
         Try
             For lngIndex = 1 To Len(str)
-                strTmp = Hex(Asc(Mid(str, lngIndex, 1)))
+                strTmp = Hex(AscW(Mid(str, lngIndex, 1)))
                 ' Hex gives no leading zero, so single-digit codes are padded to match the
                 ' two-digit table entries.
                 If Len(strTmp) = 1 Then strTmp = "0" & strTmp
