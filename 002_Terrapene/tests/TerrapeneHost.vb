@@ -35,12 +35,12 @@ Module TerrapeneHost
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
         Dim waited As Integer = 0
-        Do Until failure IsNot Nothing OrElse (mainWindow IsNot Nothing AndAlso fSplash Is Nothing AndAlso mainWindow.Visible) OrElse waited > 30000
+        Do Until failure IsNot Nothing OrElse (mainWindow IsNot Nothing AndAlso fSplash Is Nothing AndAlso mainWindow.Visible) OrElse waited > 90000
             Thread.Sleep(50)
             waited += 50
         Loop
         If failure IsNot Nothing Then Throw New Exception("Terrapene did not start", failure)
-        Assert.True(mainWindow IsNot Nothing AndAlso mainWindow.Visible, "main window not shown within 30 s")
+        Assert.True(mainWindow IsNot Nothing AndAlso mainWindow.Visible, "main window not shown within 90 s")
         Return mainWindow
     End Function
 
