@@ -89,7 +89,17 @@ Public Class PackageTests
         Assert.Equal(2, Directory.GetFiles(target & "documents", "*.txt", SearchOption.AllDirectories).Length)
         Assert.Equal("notes", File.ReadAllText(target & UrlDecode(documents.GetChild(1).GetAttrValue("DocumentLink"))))
         Assert.True(File.Exists(target & "standards.txml"))
-        Assert.StartsWith("<DocumentErrors ReportType=""4""", TerrapeneHost.Command("GETDOCUMENTERRORS"))
+        Assert.StartsWith("<DocumentErrors ReportType=""3""", TerrapeneHost.Command("GETDOCUMENTERRORS"))
+
+        ' A document whose place is taken by a folder is reported under its process's new ID.
+        Dim blocked As String = folder & "blocked" & strDirSep
+        Directory.CreateDirectory(blocked & UrlDecode(documents.GetChild(1).GetAttrValue("DocumentLink")))
+        Assert.Equal("0", TerrapeneHost.Command("IMPORTPACKAGE", blocked & "||user|" & package & "|secret"))
+        Dim report As New Chilkat.Xml
+        report.LoadXml(TerrapeneHost.Command("GETDOCUMENTERRORS"))
+        Assert.Equal("Notes", report.GetChild(0).GetAttrValue("DocumentTitle"))
+        project.LoadXmlFile(blocked & "projects.txml")
+        Assert.Equal("Child", project.FirstChild.SearchForAttribute(Nothing, "Process", "ProcessID", report.GetChild(0).GetAttrValue("ProcessID")).GetAttrValue("ProcessName"))
     End Sub
 
     ''' <summary>A wrong password gives 2; a zip that is no package gives 6 after the dialog's own message.</summary>

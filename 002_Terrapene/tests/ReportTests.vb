@@ -41,7 +41,7 @@ Public Class ReportTests
             "<Documents><Document fkProcessID='P1' fkTurtleBoxID='1' Title='Procedure'/></Documents>" &
             "<Messages><Message fkProcessID='P1' fkTurtleBoxID='1' UpdateDate='2007-03-14 13:45:00' MessageTitle='Review due' UserName='Ann Lee' MessageText='Out of date' IsFinding='1' AuditDetails='No review' AuditReportNumber='AR-7' AuditClauseDocument='7.4.1' AuditFindingLevel='2' AuditLocation='Office'/></Messages></Report>")
 
-        Dim none As String = "There are no notes or findings."
+        Dim none As String = "None."
         ' Boxes in the order 1, 6; answers rewritten by their question's type; the owner question
         ' answered from the process map; documents and messages under their box, "none" elsewhere.
         InOrder(text, "Process Report", "Demo", "Core Process", "Purchasing", "Input",

@@ -40,5 +40,36 @@ Public Class MainWindowTests
         Assert.Equal("&System|E&xit|&Tools|&Help", f.mnuSystem.Text & "|" & f.mnuSystemExit.Text & "|" & f.mnuTools.Text & "|" & f.mnuHelp.Text)
         ' one language pack: no language menu
         Assert.False(f.mnuLanguage.Visible)
+
+        ' A second language whose pack is missing: choosing it keeps the English texts, the
+        ' registry's choice and the movie's menu variable.
+        Dim packs As String = IO.Path.Combine(IO.Path.GetTempPath(), "TerrapeneMissingPack") & IO.Path.DirectorySeparatorChar
+        IO.Directory.CreateDirectory(packs)
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "System", "LanguagePacks", "eng.us.xml"), packs & "eng.us.xml", True)
+        IO.File.WriteAllText(packs & "app.cnfg.xml", "<languages default=""eng"" defaultCountry=""us""><language id=""eng"" country=""us"" name=""English"" pack=""eng.us.xml""/><language id=""fra"" country=""fr"" name=""Francais"" pack=""fra.fr.xml""/></languages>")
+        Dim engine As clsLanguageClient = liLanguageEngine
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(globalHKCUKey)
+        Dim saved As Object = key.GetValue("LanguageID")
+        Try
+            key.SetValue("LanguageID", "eng")
+            TerrapeneHost.OnUI(Sub()
+                                   f.sf.SetVariable("FSMENU", "")
+                                   liLanguageEngine = New clsLanguageClient(True)
+                                   liLanguageEngine.SetUpEngineInterface(packs)
+                                   f.GetType().GetMethod("BuildLanguageMenu", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+                                   f.mnuLanguage.MenuItems(1).PerformClick()
+                               End Sub)
+            Assert.Equal("Terrapene Process Management Suite", liLanguageEngine.GetListItem(clsLanguageClient.Terrapene_Title))
+            Assert.Equal("&Help", f.mnuHelp.Text)
+            Assert.Equal("eng", key.GetValue("LanguageID"))
+            Assert.Equal("", f.sf.GetVariable("FSMENU"))
+        Finally
+            TerrapeneHost.OnUI(Sub()
+                                   liLanguageEngine = engine
+                                   f.mnuLanguage.MenuItems.Clear()
+                                   f.mnuLanguage.Visible = False
+                               End Sub)
+            If saved Is Nothing Then key.DeleteValue("LanguageID", False) Else key.SetValue("LanguageID", saved)
+        End Try
     End Sub
 End Class

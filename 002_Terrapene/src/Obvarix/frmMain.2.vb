@@ -328,7 +328,11 @@ Partial Friend Class frmMain
 	''' </summary>
 	Private Function LoadValuesForALanguage(ByVal index As Integer) As Boolean
 		Try
-			If Not liLanguageEngine.ChangeLanguage(liLanguageEngine.GetLanguageID(index), liLanguageEngine.GetCountryID(index)) Then Return False
+			If Not liLanguageEngine.ChangeLanguage(liLanguageEngine.GetLanguageID(index), liLanguageEngine.GetCountryID(index)) Then
+				' The engine keeps the previous pack when a load fails; its texts are loaded again.
+				SetAllLanuageValues()
+				Return False
+			End If
 			SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "LanguageID", liLanguageEngine.GetLanguageID(index))
 			SetKeyValue(Microsoft.Win32.RegistryHive.CurrentUser, globalHKCUKey, "CountryID", liLanguageEngine.GetCountryID(index))
 			Return SetAllLanuageValues()

@@ -374,7 +374,7 @@ ERR_CHECKIFVALIDPACKAGE:
 			If Not destination.EndsWith(strDirSep) Then destination &= strDirSep
 			mIDNew = New Scripting.Dictionary
 			UpdateProjectName()
-			initDocumentErrorReport(4, fileName)
+			initDocumentErrorReport(3, fileName)
 			documentErrorXML.UpdateAttribute("ProjectName", projectName)
 			Dim result As Object = extractZipToFolder(ckzip, destination)
 			If result Is Nothing Then result = 5
@@ -399,6 +399,10 @@ ERR_CHECKIFVALIDPACKAGE:
 				If process.GetAttrValue("ParentProcessID") IsNot Nothing Then ReID(process, "ParentProcessID")
 				project.AddChildTree(process)
 			Loop
+			' The report's rows were written during extraction, with the package's process IDs.
+			For i As Integer = 0 To documentErrorXML.NumChildrenHavingTag("Document") - 1
+				ReID(documentErrorXML.GetNthChildWithTag("Document", i), "ProcessID")
+			Next
 			saveString(destination & "projects.txml", package.GetXml())
 
 			Dim documentsFile As String = destination & "documents" & strDirSep & "documents.txml"
