@@ -47,8 +47,6 @@ Public Class WindowCommandTests
         Dim lf As frmLog = Nothing
         Try
             key.SetValue("LogTop", 120) : key.SetValue("LogLeft", 140)
-            ' the movie's entries are set first: under Mono a list scrolling on one window thread
-            ' while another pumps can hang both
             Dim recent As String = Now.ToString("h:mm:ss tt") & ":000", old As String = Now.AddMinutes(-5).ToString("h:mm:ss tt") & ":000"
             For Each entry As String() In {New String() {"map loaded", "1", recent}, New String() {"box clicked", "3", old}}
                 Dim n As String = "_root.logObj." & If(entry(0) = "map loaded", "0", "1") & "."
@@ -90,7 +88,6 @@ Public Class WindowCommandTests
                           lf.Top = 200
                           lf.Close()
                       End Sub)
-            Assert.True(WaitFor(Function() Not logThread.IsAlive))
             Assert.Equal("200|140", key.GetValue("LogTop") & "|" & key.GetValue("LogLeft"))
         Finally
             If lf IsNot Nothing AndAlso lf.IsHandleCreated AndAlso lf.Visible Then lf.Invoke(Sub() lf.Close())

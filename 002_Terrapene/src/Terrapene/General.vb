@@ -80,9 +80,8 @@ Module General
     End Sub
 
     Public Sub startLogThread()
-        ' Run blocks the calling thread until the log window is closed. ShowDialog would do the
-        ' same, but under Mono a modal loop disables the forms of every thread, the main window too.
-        Application.Run(TerrapeneForms.LogForm)
+        ' ShowDialog blocks the calling thread until the log window is closed.
+        TerrapeneForms.LogForm.ShowDialog()
         TerrapeneForms.LogForm.WindowState = FormWindowState.Normal
     End Sub
 

@@ -62,7 +62,10 @@ Partial Friend Class frmLog
 
     End Sub
     Public Sub updateLogText()
-        If (curLogText <> "") Then
+        ' The window runs on its own thread; a call from another thread is handed to it.
+        If InvokeRequired Then
+            BeginInvoke(New MethodInvoker(AddressOf updateLogText))
+        ElseIf (curLogText <> "") Then
             txtLog.Text &= curLogText
             ' A zero cap means no limit. Otherwise only the newest characters are kept: at 1200
             ' characters with a cap of 1000, Substring(200) keeps the last 1000.
@@ -91,6 +94,10 @@ Partial Friend Class frmLog
     ''' updateLogText.
     ''' </summary>
     Public Sub addLog(ByVal entry As clsLogObj)
+        If InvokeRequired Then
+            BeginInvoke(New Action(Of clsLogObj)(AddressOf addLog), entry)
+            Return
+        End If
         ' The line is made first: reading a cap the user is still typing raises its ValueChanged.
         Dim line As String = formatLogLine(entry)
         objLog.Add(entry)

@@ -263,12 +263,10 @@ Partial Friend Class frmMain
 
             ' log
             Case "SHOWLOG"
-                ' The log window runs modally on its own thread, STA for the clipboard (Copy).
-                If logThread Is Nothing OrElse Not logThread.IsAlive Then
-                    logThread = New Threading.Thread(AddressOf startLogThread)
-                    logThread.SetApartmentState(Threading.ApartmentState.STA)
-                    logThread.Start()
-                End If
+                ' Shown by this thread, not on logThread: under Mono a text box scrolling while
+                ' another thread runs a message loop can hang both (mono/mono#20598).
+                TerrapeneForms.LogForm.Show()
+                TerrapeneForms.LogForm.Activate()
 
             Case "UPDATELOG"
                 TerrapeneForms.LogForm.updateLog(sf)
