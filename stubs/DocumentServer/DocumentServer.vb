@@ -7,8 +7,7 @@
 '                              answers DONE
 '   GET  ?file=<name>          the standards file <name>; 404 when it is not stored
 ' Documents are the files <folder>/documents/<id>, standards files <folder>/files/<name>.
-' Start: DocumentServer.exe [port] [folder]   (defaults 8090 and ServerData), bound to 127.0.0.1;
-' it writes one line per request.
+' Start: DocumentServer.exe [port] [folder]   (defaults 8090 and ServerData), bound to 127.0.0.1.
 Imports System.IO
 Imports System.Net
 Imports System.Threading
@@ -50,7 +49,6 @@ Namespace DocumentServer
                 End Try
                 Try
                     Answer(context.Request, context.Response)
-                    Console.WriteLine(context.Request.HttpMethod & " " & context.Request.RawUrl & " (" & context.Request.ContentLength64 & " bytes in): " & context.Response.StatusCode)
                 Catch ex As Exception
                     Console.Error.WriteLine(context.Request.RawUrl & ": " & ex.Message)
                     context.Response.StatusCode = 500

@@ -62,7 +62,7 @@ Partial Friend Class frmLog
 
     End Sub
     Public Sub updateLogText()
-        ' The window runs on its own thread; a call from another thread is handed to it.
+        ' A call from another thread than the window's is handed to the window's thread.
         If InvokeRequired Then
             BeginInvoke(New MethodInvoker(AddressOf updateLogText))
         ElseIf (curLogText <> "") Then
