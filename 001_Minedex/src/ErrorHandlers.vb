@@ -61,10 +61,10 @@ Public Class ErrorHandlers
                                 errorText &= replaceBlankTermWithValue("9f52e8bc-02ba-40e5-aa0d-36896245bdc5", "Value:") & " " & replaceBlankTermWithValue("db35b4fc-ac67-4c14-a482-a6ed30bc3c81", "Unknown")
                             End Try
                         End If
-                        If i < parameters.Length - 1 Then errorText &= vbNewLine
                     Else
                         errorText &= replaceBlankTermWithValue("9f52e8bc-02ba-40e5-aa0d-36896245bdc5", "Value:") & " " & replaceBlankTermWithValue("5932036a-8400-4395-84b7-2ffc081ab145", "Nothing")
                     End If
+                    If i < parameters.Length - 1 Then errorText &= vbNewLine
                 Next
             End If
 
@@ -91,6 +91,7 @@ Public Class ErrorHandlers
 
             errorMessage = New frmError(errorText, iconID)
             errorMessage.ShowDialog()
+            errorMessage.Dispose()
 
         Catch ex2 As Exception
             Try

@@ -36,6 +36,7 @@ Friend Module mdlRegistry
 			If (objSubKey Is Nothing) Then
 				objSubKey = objParentKey.CreateSubKey(SubKeyName)
 			End If
+			objSubKey.Close()
 
 			Return True
 
@@ -79,6 +80,7 @@ Friend Module mdlRegistry
 			End If
 
 			objSubKey.SetValue(ValueName, Value)
+			objSubKey.Close()
 
 		Catch ex As System.Exception
 
@@ -112,12 +114,13 @@ Friend Module mdlRegistry
 					objParentKey = Microsoft.Win32.Registry.Users
 			End Select
 
-			objSubKey = objParentKey.OpenSubKey(SubKeyName, True)
+			objSubKey = objParentKey.OpenSubKey(SubKeyName)
 
 			If (objSubKey Is Nothing) Then
 				Return ReturnValue
 			Else
 				ReturnValue = objSubKey.GetValue(ValueName)
+				objSubKey.Close()
 			End If
 
 		Catch ex As System.Exception
@@ -273,6 +276,7 @@ Friend Module General
 					clsLanguageInterface.CurrentLanguageID = "eng"
 					clsLanguageInterface.CurrentCountryID = "us"
 				End If
+				AppKey.Close()
 			End If
 
 			' The main form opens only if the language engine starts. Otherwise a message is shown
@@ -331,6 +335,7 @@ Friend Module General
 			End If
 
 			AppKey.SetValue("CountryID", sTemp)
+			AppKey.Close()
 
 		Catch ex As System.Exception
 		End Try
@@ -349,6 +354,7 @@ Friend Module General
 
 
 			AppKey.SetValue("app", sApp)
+			AppKey.Close()
 
 		Catch ex As System.Exception
 		End Try

@@ -276,8 +276,7 @@ Public Class clsLanguageInterface
                     If AreFontsInstalled(m_LangIDs(i)) = False Then
                         RemoveLanguageFromList(i)
                     End If
-                End If
-                If m_LangIDs(i) = "jpn" Then
+                ElseIf m_LangIDs(i) = "jpn" Then
                     If AreFontsInstalled(m_LangIDs(i)) = False Then
                         RemoveLanguageFromList(i)
                     End If
@@ -459,8 +458,8 @@ Public Class clsLanguageInterface
                 If GetCollectionOfTerms = False Then Exit Function
                 ub = aNewVals.Count
 
-                ReDim aIds(ub)
-                ReDim aVals(ub)
+                ReDim aIds(ub - 1)
+                ReDim aVals(ub - 1)
 
                 For lIdx = 0 To ub - 1
                     aIds(lIdx) = aNewIds(lIdx)

@@ -71,9 +71,9 @@ Public Class frmAbout
     End Function
 
     ''' <summary>
-    ''' Under 1024 the result is always "0 KB" or "1 KB", whatever booleanFormatOnly says. Otherwise
-    ''' False divides by 1024 and rounds with CLng, so 2147483648 gives "2,097,152 KB" and 2560
-    ''' gives "2 KB". True uses lSize as it is.
+    ''' False takes bytes: under 1024 the result is "0 KB" or "1 KB", else it divides by 1024 and
+    ''' rounds with CLng, so 2147483648 gives "2,097,152 KB" and 2560 gives "2 KB". True takes
+    ''' kilobytes and uses lSize as it is, so 256 gives "256 KB".
     ''' </summary>
     Private Function formatSize(ByVal lSize As Long, ByVal booleanFormatOnly As Boolean) As String
 
@@ -86,7 +86,7 @@ Public Class frmAbout
         lKiloBytes = 0
 
         'Check the size
-        If lSize < 1024 Then
+        If lSize < 1024 And Not booleanFormatOnly Then
             If lSize = 0 Then
                 sSize = "0"
             Else
@@ -233,7 +233,7 @@ Public Class frmAbout
             sSystemInfo = sSystemInfo + "Manufacturer: " + objQueryResult.Item("Manufacturer").ToString() + ControlChars.CrLf
             sSystemInfo = sSystemInfo + "Computer Processor: " + objQueryResult.Item("Caption").ToString() + ControlChars.CrLf
             sSystemInfo = sSystemInfo + "CPU Speed: " + formatSpeed(Long.Parse(objQueryResult.Item("MaxClockSpeed").ToString())) + ControlChars.CrLf
-            sSystemInfo = sSystemInfo + "L2 Cache Size: " + formatSize(Long.Parse(objQueryResult.Item("L2CacheSize").ToString()), False) + ControlChars.CrLf
+            sSystemInfo = sSystemInfo + "L2 Cache Size: " + formatSize(Long.Parse(objQueryResult.Item("L2CacheSize").ToString()), True) + ControlChars.CrLf
 
         Next
 

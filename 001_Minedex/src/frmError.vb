@@ -69,7 +69,8 @@ Public Class frmError
             Clipboard.SetDataObject(txtError.Text, True)
             Cursor.Current = Cursors.Default
         Catch ex As Exception
-
+            Cursor.Current = Cursors.Default
+            ErrorHandlers.showMessage(ex.Message)
         End Try
 
     End Sub

@@ -93,6 +93,7 @@ Public Class frmMain
 
         ' Get List of Installed Product Registry Keys (none while no product has been installed)
         KeyNames = If(subKey Is Nothing, New String() {}, subKey.GetSubKeyNames())
+        If subKey IsNot Nothing Then subKey.Close()
 
         ' Populate Products list
         Dim S As Integer
@@ -104,6 +105,7 @@ Public Class frmMain
             ID = CStr(subKey.GetValue("ProductCode"))
             Name = CStr(subKey.GetValue("Name"))
             Version = CStr(subKey.GetValue("Version"))
+            subKey.Close()
 
             ' Add Product into array
             If ID IsNot Nothing Or Name IsNot Nothing Or Version IsNot Nothing Then
@@ -256,6 +258,8 @@ Public Class frmMain
 #Region " Display Update Details "
 
     Private Sub lstUpdates_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstUpdates.SelectedIndexChanged
+        ' Clearing the list for a new check leaves no update selected.
+        If lstUpdates.SelectedIndex < 0 Then Exit Sub
 
         If General.bOnline = False Then
             txtUpdateDescription.Text = objUpdateOffline.UpdateDescription(lstUpdates.SelectedIndex)
@@ -354,11 +358,12 @@ Public Class frmMain
     Private Sub OnDownloadComplete( _
                 ByVal nResultCode As Integer) Handles objUpdateOffline.OnDownloadComplete, objUpdateOnline.OnDownloadComplete
 
-        ' A nonzero result code takes this path. Both branches clear the in-progress flag and
-        ' rebuild the update list.
+        ' A nonzero result code takes this path. Both branches report the failure, clear the
+        ' in-progress flag and rebuild the update list.
         If nResultCode <> 0 Then
             If General.bOnline = False Then
-                objUpdateOffline.InstallUpdate()
+                MsgBox(clsLanguageInterface.GetListItem("471a4d2f-e7c0-4744-85b8-1c1cb6000de8"), MsgBoxStyle.Exclamation, Application.ProductName)
+                objLog.WriteToLog("Download Error: " & vbTab & Convert.ToString(lstUpdates.SelectedItem))
 
             Else
                 MsgBox(clsLanguageInterface.GetListItem("471a4d2f-e7c0-4744-85b8-1c1cb6000de8"), MsgBoxStyle.Exclamation, Application.ProductName)

@@ -58,6 +58,26 @@ Public Class StartUpTests
         End Try
     End Sub
 
+    ''' <summary>Korean listed first and Japanese after it, with no east asian fonts in the fonts folder: both are dropped.</summary>
+    <Fact>
+    Public Sub LanguagesWithoutTheirFontsAreNotListed()
+        Const shellFolders As String = ".DEFAULT\Software\Microsoft\Windows\CurrentVersion\Explorer\Shell Folders"
+        Dim config As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "app.cnfg.xml")
+        Dim original As String = File.ReadAllText(config)
+        File.WriteAllText(config, original.Replace("<language id=""eng""", "<language id=""kor"" country=""kr"" name=""Korean"" pack=""kor.kr.xml"" /><language id=""jpn"" country=""jp"" name=""Japanese"" pack=""jpn.jp.xml"" /><language id=""eng"""))
+        Registry.Users.CreateSubKey(shellFolders).SetValue("Fonts", Path.GetTempPath())
+        Try
+            Dim f As frmMain = Updater.Start()
+            Assert.Equal(1, clsLanguageInterface.GetNumberOfLanguages())
+            Assert.Equal("eng", clsLanguageInterface.GetLanguageID(0))
+            Assert.False(f.mnuLanguages.Visible)
+        Finally
+            General.mFrmMain.Dispose()
+            Registry.Users.DeleteSubKeyTree(".DEFAULT\Software\Microsoft", False)
+            File.WriteAllText(config, original)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub StartUpErrorShowsDialogWithDetailsAndCopy()
         Updater.KeepUserSettings(

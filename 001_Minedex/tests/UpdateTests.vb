@@ -93,6 +93,36 @@ Public Class UpdateTests
         Assert.Equal({"download begin", "download complete 0", "update begin", "update complete, installed True", "install returned"}, events)
     End Sub
 
+    ''' <summary>An offline download that fails is reported and logged, and nothing is installed.</summary>
+    <Fact>
+    Public Sub FailedOfflineDownloadIsReported()
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        General.bOnline = False
+        General.m_sServerLocation = Listing({"1.2.0.0", "", "missing-" & Path.GetRandomFileName() & ".exe"})
+        General.m_sVersion = "1.0.0.0"
+        Dim log As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Minedex International", "Updater.log")
+        Dim shown As String = Nothing
+        Dim closer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If open IsNot General.mFrmMain Then shown = open.Text : open.Close()
+                                    Next
+                                End Sub
+        Dim f As frmMain = Updater.Start(remote:=True)
+        Try
+            closer.Start()
+            f.lstUpdates.SelectedIndex = 0
+            f.btnUpdate.PerformClick()
+            Assert.True(Pump(Function() shown IsNot Nothing))
+            Assert.EndsWith("Download Error: " & vbTab & "Update 1.2.0.0", File.ReadAllLines(log).Last())
+            Assert.Equal({"Update 1.2.0.0"}, f.lstUpdates.Items.Cast(Of String)())
+        Finally
+            closer.Dispose()
+            f.Dispose()
+            General.bOnline = True
+        End Try
+    End Sub
+
     <Fact>
     Public Sub CancelStopsTheOnlineDownloadWithoutACompletion()
         SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
