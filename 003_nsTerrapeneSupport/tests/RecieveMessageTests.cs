@@ -99,5 +99,12 @@ public unsafe class RecieveMessageTests
         Assert.True(ImmGetContext(hwnd) == null);
         support.enableIME(1);
         Assert.True(ImmGetContext(hwnd) == context);
+
+        // turned off as the first call: the input method was on from the start
+        var first = new clsTerrapeneSupport();
+        var other = (IntPtr)0x4105;
+        Send(first, other, WM_KEYDOWN, 'A', 0x001E0001);
+        first.enableIME(0);
+        Assert.True(ImmGetContext(other) == null);
     }
 }

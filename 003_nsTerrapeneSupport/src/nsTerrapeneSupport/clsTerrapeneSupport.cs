@@ -29,7 +29,8 @@ namespace nsTerrapeneSupport
             len = 0;
             this.bCompositionEndedViaEnter = 0;
             oldHIMC = null;
-            isEnabled = 0;
+            // The input method is on for a new window until the movie turns it off.
+            isEnabled = 1;
             textX = 0;
             textWidth = 0;
 
@@ -112,6 +113,7 @@ namespace nsTerrapeneSupport
                     // With no context associated, the window gets plain keystrokes and no
                     // composition.
                     Module.ImmAssociateContext(HWnd, null);
+                    Module.ImmReleaseContext(HWnd, oldHIMC);
 
 
                 }
