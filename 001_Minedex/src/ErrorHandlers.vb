@@ -95,9 +95,9 @@ Public Class ErrorHandlers
 
         Catch ex2 As Exception
             Try
-                ' The same StackTrace.Substring call can fail here for the same reason. When it
-                ' does, the inner fallback reports ex2 instead of ex.
-                showMessage(replaceBlankTermWithValue("2647181a-a63d-4725-bb2e-3b8a5ad4c751", "An error has occurred") & vbNewLine & replaceBlankTermWithValue("2c243158-d5ef-431d-8148-66cde74273c9", "Error Located") & ex.StackTrace.Substring(2) & vbNewLine & replaceBlankTermWithValue("dbbb4a99-2bd7-4096-bf6d-a79921a4231f", "Error Message:") & " " & ex.Message)
+                ' Mid also takes an exception that was never thrown and has no trace. If this
+                ' fails too, the inner fallback reports ex2 instead of ex.
+                showMessage(replaceBlankTermWithValue("2647181a-a63d-4725-bb2e-3b8a5ad4c751", "An error has occurred") & vbNewLine & replaceBlankTermWithValue("2c243158-d5ef-431d-8148-66cde74273c9", "Error Located") & Mid(ex.StackTrace, 3) & vbNewLine & replaceBlankTermWithValue("dbbb4a99-2bd7-4096-bf6d-a79921a4231f", "Error Message:") & " " & ex.Message)
             Catch ex3 As Exception
                 ' This uses literal English text and only ex2's details, so it does not repeat the
                 ' lookup or the values that just failed.

@@ -241,10 +241,10 @@ Partial Friend Class frmMain
         Catch ex As Exception
             Dim msg As String
 
-            ' Any exception during the check shows the same message and title as the no-updates
-            ' case.
-            msg = liLanguageEngine.GetListItem("ed882b95-349d-47ca-9587-564b8662a2ea")
-            MsgBox(msg, , liLanguageEngine.GetListItem("c3062556-e0d2-4938-a00b-c1e0dcfeea44"))
+            ' Any exception during the check shows the same message and title as an unreachable
+            ' update service.
+            msg = liLanguageEngine.GetListItem("e8a34fe5-1b5b-4313-b237-c15c5aedcba1")
+            MsgBox(msg, MsgBoxStyle.Exclamation, liLanguageEngine.GetListItem("a91a6e9b-b665-44bd-98fb-2be51faaf13e"))
         Finally
             ' This runs on every path, including exceptions, so the cursor and the busy flag are
             ' always reset. UPDATERDONE can therefore reach Flash twice on a successful check.
@@ -411,9 +411,10 @@ Partial Friend Class frmMain
 
                             setupresult = langObj.SetUpEngineInterface(standardDir)
 
-                            ' A setup result of 0 aborts the load. The engine stays in
-                            ' liStandards, so the next call skips setup and reuses it.
+                            ' A setup result of 0 aborts the load. The engine is dropped from
+                            ' liStandards, so the next call sets it up again.
                             If setupresult = 0 Then
+                                liStandards.Remove(keyPrefix & standardID)
                                 Throw New Exception(liLanguageEngine.GetListItem("7544a6a8-6a67-4947-a44c-8d3d24f35744") & " " & standardID)
                             End If
                         End If

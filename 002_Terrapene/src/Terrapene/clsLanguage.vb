@@ -49,7 +49,7 @@ Public Class clsLanguageStandard : Inherits clsLanguageInterface
 End Class
 
 Public Class clsLanguageInterface
-    Protected FInstance As clsLanguageInterface = Nothing
+    Protected Shared FInstance As clsLanguageInterface = Nothing
     Protected m_engine As PLENGINELib.Engine
     Protected m_lstTerms As New System.Collections.SortedList
     Protected isMain As Boolean
@@ -73,7 +73,7 @@ Public Class clsLanguageInterface
                 'Get our globalvars
                 FInstance.m_CurrentLanguageID = globalCurrentLanguageID
                 FInstance.m_CurrentCountryID = globalCurrentCountryID
-                m_CurrentLanguageName = globalCurrentLanguageName
+                FInstance.m_CurrentLanguageName = globalCurrentLanguageName
                 FInstance.m_LanguageConfigFile = configFilename
                 FInstance.m_LangIDs = New System.Collections.ArrayList
                 FInstance.m_LangNames = New System.Collections.ArrayList
@@ -260,8 +260,7 @@ Public Class clsLanguageInterface
                     If Not Me.AreFontsInstalled(m_LangIDs.Item(i)) Then
                         Me.RemoveLanguageFromList(i)
                     End If
-                End If
-                If m_LangIDs.Item(i) = "jpn" Then
+                ElseIf m_LangIDs.Item(i) = "jpn" Then
                     If Not Me.AreFontsInstalled(m_LangIDs.Item(i)) Then
                         Me.RemoveLanguageFromList(i)
                     End If
@@ -325,9 +324,12 @@ Public Class clsLanguageInterface
     Public Function ChangeLanguage(ByVal sNewLangID As String, ByVal sNewCtyID As String) As Boolean
         Dim retVal As Boolean = True
         Try
-            m_CurrentLanguageID = sNewLangID
-            m_CurrentCountryID = sNewCtyID
             retVal = m_engine.LoadLanguage(sNewLangID, sNewCtyID)
+            ' The current language changes only when the engine has loaded the new one.
+            If retVal Then
+                m_CurrentLanguageID = sNewLangID
+                m_CurrentCountryID = sNewCtyID
+            End If
             m_lastLanguageChangeSucceeded = retVal
             m_lstTerms.Clear()
         Catch ex As Exception
@@ -353,7 +355,7 @@ Public Class clsLanguageInterface
                         If retVal And Not asVals Is Nothing Then
                             If asVals.Length > 0 Then
                                 For x = 0 To asIds.Length - 1
-                                    If asVals(x).IndexOf("\n") > 0 Then
+                                    If asVals(x).IndexOf("\n") > -1 Then
                                         asVals(x) = asVals(x).Replace("\n", ControlChars.Cr & ControlChars.Cr)
                                     End If
                                     aNewIDs.Add(asIds(x))
@@ -370,7 +372,7 @@ Public Class clsLanguageInterface
                     ReDim aIds(iNumItems - 1)
                     ReDim aVals(iNumItems - 1)
                     For i = 0 To iNumItems - 1
-                        If aNewVals.Item(i).indexof("\n") > 0 Then aNewVals.Item(i) = aNewVals.Item(i).Replace("\n", ControlChars.Cr & ControlChars.Cr)
+                        If aNewVals.Item(i).indexof("\n") > -1 Then aNewVals.Item(i) = aNewVals.Item(i).Replace("\n", ControlChars.Cr & ControlChars.Cr)
                         aIds(i) = aNewIDs.Item(i)
                         aVals(i) = aNewVals.Item(i)
                     Next

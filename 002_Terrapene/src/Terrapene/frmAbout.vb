@@ -24,6 +24,7 @@ Friend Class frmAbout
 		' Modal and owned by this dialog, so the About window stays blocked until the version
 		' window closes.
 		doVersionCheck.ShowDialog(Me)
+		doVersionCheck.Dispose()
 	End Sub
 
 	Public Sub StartSysInfo()

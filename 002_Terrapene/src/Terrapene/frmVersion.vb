@@ -41,10 +41,10 @@ Public Class frmVersion
             ' Passing True keeps the text on the clipboard after the application exits.
             Clipboard.SetDataObject(sContent, True)
         Catch ex As Exception
-
+            showErrorMessage(ex, createParameterObjectArray(), Nothing, 0)
         End Try
 
-        ' Runs after every copy attempt, because the Catch above swallows all errors.
+        ' Runs after every copy attempt, because the Catch above reports the error and goes on.
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default()
 
     End Sub
@@ -182,8 +182,8 @@ Public Class frmVersion
     End Function
 
     ''' <summary>
-    ''' Returns a size in KB. Sizes under 1024 show as "0" or "1", so anything nonzero rounds up to
-    ''' 1 KB. When booleanFormatOnly is True, lSize is taken as KB already and only formatted.
+    ''' Returns a size in KB. Byte sizes under 1024 show as "0" or "1", so anything nonzero rounds
+    ''' up to 1 KB. When booleanFormatOnly is True, lSize is taken as KB already and only formatted.
     ''' </summary>
     Private Function formatSize(ByVal lSize As Long, ByVal booleanFormatOnly As Boolean) As String
         Dim sTempValue As String = ""
@@ -194,7 +194,7 @@ Public Class frmVersion
 
         lTemp = 0
 
-        If lSize < 1024 Then
+        If lSize < 1024 And Not booleanFormatOnly Then
             If lSize = 0 Then
                 sTempValue = "0"
             Else

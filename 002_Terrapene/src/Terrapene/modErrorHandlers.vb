@@ -87,11 +87,11 @@ Module modErrorHandlers
                                 strMessage = strMessage & replaceBlankTermWithValue("fff40055-3883-448d-b001-516a804e19d9", "Value:") & " " & replaceBlankTermWithValue("db35b4fc-ac67-4c14-a482-a6ed30bc3c81", "Unknown")
                             End Try
                         End If
-                        If loopCounter < myParams.Length - 1 Then
-                            strMessage = strMessage & vbCrLf
-                        End If
                     Else
                         strMessage = strMessage & replaceBlankTermWithValue("fff40055-3883-448d-b001-516a804e19d9", "Value:") & " " & replaceBlankTermWithValue("5932036a-8400-4395-84b7-2ffc081ab145", "Nothing")
+                    End If
+                    If loopCounter < myParams.Length - 1 Then
+                        strMessage = strMessage & vbCrLf
                     End If
                 Next loopCounter
             End If
@@ -126,10 +126,10 @@ Module modErrorHandlers
             locDialog.ShowDialog()
         Catch exCaught As Exception
             ' If building or showing the dialog fails, show the original exception in a plain
-            ' message box. If that also fails, use untranslated text with the exception from the
-            ' first attempt.
+            ' message box (Mid also takes an exception that was never thrown and has no trace). If
+            ' that also fails, use untranslated text with the exception from the first attempt.
             Try
-                showMessage(replaceBlankTermWithValue("5d21d958-b580-43a7-bc06-3d962a92b411", "An error has occurred") + vbCrLf + replaceBlankTermWithValue("bf1ee835-ba36-4d5f-ac9a-6958fcb9838f", "Error Located") + ex.StackTrace.Substring(2) & vbCrLf & replaceBlankTermWithValue("960a3260-a8a4-4671-afee-b5c9a5eb0608", "Error Message:") & " " & ex.Message)
+                showMessage(replaceBlankTermWithValue("5d21d958-b580-43a7-bc06-3d962a92b411", "An error has occurred") + vbCrLf + replaceBlankTermWithValue("bf1ee835-ba36-4d5f-ac9a-6958fcb9838f", "Error Located") + Mid(ex.StackTrace, 3) & vbCrLf & replaceBlankTermWithValue("960a3260-a8a4-4671-afee-b5c9a5eb0608", "Error Message:") & " " & ex.Message)
             Catch ex2 As Exception
                 showMessage("An error has occurred" + vbCrLf + "Error Located" + exCaught.StackTrace.Substring(2) & vbCrLf & "Error Message: " & exCaught.Message)
             End Try
