@@ -78,6 +78,8 @@ Public Class DocumentTests
     Public Sub UploadRefusesMissingTooLargeAndEmptyFiles()
         Dim file As String = WriteFile("large.bin", 1000)
         Assert.Equal("1", Command("UPLOADFILE", "doc2|" & file & ".missing|" & uploadURL & "|536870912"))
+        ' no port given, a colon in the query
+        Assert.Equal("1", Command("UPLOADFILE", "doc2|" & file & ".missing|http://127.0.0.1/documents/upload?title=Plan:draft|536870912"))
         Assert.Equal("2", Command("UPLOADFILE", "doc2|" & file & "|" & uploadURL & "|999"))
         Assert.Equal("3", Command("UPLOADFILE", "doc2|" & WriteFile("empty.bin", 0) & "|" & uploadURL & "|536870912"))
         Assert.Equal("4", Command("UPLOADFILE", "doc2|" & file & "|" & uploadURL & "|abc"))

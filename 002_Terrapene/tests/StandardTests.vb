@@ -12,6 +12,19 @@ Public Class StandardTests
         Return (New HashInfo).generateFileHashString(file)
     End Function
 
+    ''' <summary>END stops the check thread with abortThread while it runs, not paused.</summary>
+    <Fact>
+    Public Sub AbortThreadEndsARunningThread()
+        Dim running As New Threading.Thread(Sub()
+                                                Do
+                                                    Threading.Thread.Sleep(10)
+                                                Loop
+                                            End Sub) With {.IsBackground = True}
+        running.Start()
+        abortThread(running)
+        Assert.True(running.Join(5000))
+    End Sub
+
     ''' <summary>A missing or stale file is downloaded, a current one is left alone; the awaited language's last file ends the loading screen.</summary>
     <Fact>
     Public Sub TheCheckDownloadsMissingAndStaleFilesOnly()

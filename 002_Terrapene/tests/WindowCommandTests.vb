@@ -146,6 +146,10 @@ Public Class WindowCommandTests
         TerrapeneHost.Command("CLEARCOMPOSITION")
         Assert.Equal("", TerrapeneHost.Command("GETCOMPOSITIONSTRING"))
         Assert.Equal("0", TerrapeneHost.Command("COMPOSITIONENDEDVIAENTER"))
+        ' a UTF-16 unit of 8000 or more, negative as the helper's Short
+        ImmSetCompositionStringW(ImmGetContext(hwnd), 9, "가", 2, IntPtr.Zero, 0)
+        gTerrapeneSupport.recieveMessage(Message.Create(hwnd, &H10F, IntPtr.Zero, New IntPtr(8)))
+        Assert.Equal("가", TerrapeneHost.Command("GETCOMPOSITIONSTRING"))
 
         TerrapeneHost.Command("ENABLEIME", "1")
         TerrapeneHost.Command("ENABLEIME", "0")

@@ -249,19 +249,16 @@ Partial Friend Class frmMain
 
 				' AndAlso stops before the queue is touched when it is Nothing. Under Option
 				' Strict Off the item count converts to Boolean, so any nonzero count for this
-				' priority takes this branch. The check thread is suspended while prioritize
-				' reorders the queue and is resumed afterwards.
+				' priority takes this branch. The check thread takes the queue's lock for each
+				' change, so prioritize reorders it between two of them.
 				If Not bWasPaused = 0 AndAlso gStandardsDownloadQueue.getNumItemsForPriorityLevel(mnuItem.Index + 1) Then
 					' New language selected, check for new files
-					gStandardsFileCheckThread.Suspend()
-
+					SyncLock gStandardsDownloadQueue
                     ' Push the new language download priority up to 1
                     gStandardsDownloadQueue.prioritize(mnuItem.Index + 1)
-
-                    ' New item popped in, resume check
-                    gStandardsFileCheckThread.Resume()
+					End SyncLock
 					' Records which priority level the loading screen is waiting for. It is set
-					' only after the queue has been reordered and the check thread resumed.
+					' only after the queue has been reordered.
 					gStandardsDownloadQueueWaitIndex = mnuItem.Index + 1
 					' The loading text is looked up in the new language, which has already loaded
 					' by this point. Otherwise CHANGEDLANGUAGE goes to the movie at once.
@@ -355,10 +352,10 @@ Partial Friend Class frmMain
 		' Loading finishes only after the splash time has run out and thdMain has ended. Until
 		' both hold, the timer keeps ticking. Example: a total of 3000 ms with a 100 ms interval
 		' can first finish on the 30th tick.
-		If currentSplashScreenTime >= totalSplashScreenTime And Not thdMain.IsAlive Then
+		If currentSplashScreenTime >= totalSplashScreenTime And Not thdMain.IsAlive And splashTimer.Enabled Then
 			'main thread must be done when splash screen is done
-			mainLoadFinished()
 			splashTimer.Stop()
+			mainLoadFinished()
 		End If
 	End Sub
 
@@ -378,13 +375,17 @@ Partial Friend Class frmMain
 		splashTimer.Start()
 	End Sub
 	''' <summary>
-	''' This runs on thdMain, not on the thread that created the form. It hides the form and then
-	''' runs mainThread on that thread.
+	''' This runs on thdMain, not on the thread that created the form. It has the form hidden on
+	''' that thread (at once while the form has no window yet) and then runs mainThread on thdMain.
 	''' </summary>
 	Public Shared Sub startMainThread()
 
-        TerrapeneFormsClass.MainForm.Hide()
-        TerrapeneFormsClass.MainForm.Visible = False
+        If TerrapeneFormsClass.MainForm.InvokeRequired Then
+            TerrapeneFormsClass.MainForm.BeginInvoke(New MethodInvoker(AddressOf TerrapeneFormsClass.MainForm.Hide))
+        Else
+            TerrapeneFormsClass.MainForm.Hide()
+            TerrapeneFormsClass.MainForm.Visible = False
+        End If
         TerrapeneFormsClass.MainForm.mainThread()
 
 	End Sub
@@ -399,11 +400,11 @@ Partial Friend Class frmMain
 	''' <summary>
 	''' Called by the splash timer (on the UI thread) once the splash time is up and mainThread has
 	''' ended: close the splash, apply the language texts, build the language menu, set the menus
-	''' for a start without a project, show the window and start the update check on a worker. A
-	''' tick already queued when the timer stopped finds it disabled and does nothing.
+	''' for a start without a project, show the window and start the update check on a worker. The
+	''' timer is stopped first, so a tick already queued (or one during a dialog shown here) does
+	''' not load again.
 	''' </summary>
 	Public Sub mainLoadFinished()
-		If Not splashTimer.Enabled Then Exit Sub
 		If Not splashOverride AndAlso fSplash IsNot Nothing Then
 			fSplash.Close()
 			fSplash = Nothing
@@ -498,6 +499,7 @@ Partial Friend Class frmMain
 
         udfSplash = New frmAbout()
         udfSplash.ShowDialog(Me)
+        udfSplash.Dispose()
     End Sub
     Public Sub mnuHelpAdditional_Popup(ByVal eventSender As System.Object, ByVal eventArgs As EventArgs) Handles mnuHelpAdditional.Popup
         mnuHelpAdditional_Click(eventSender, eventArgs)

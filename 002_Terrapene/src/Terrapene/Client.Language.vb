@@ -258,7 +258,7 @@ Namespace Terrapene
         Private Const sNonErrorMessagesCollectionID As String = "fbc65563-f340-40f9-ba29-250abb2f6885"
 
         'Titles
-        Private Const sTitleCollectionID As String = "fbc65563-f340-40f9-ba29-250abb2f6885"
+        Private Const sTitleCollectionID As String = "5c0e8f4a-2d7b-4e36-9a1c-6f3b8d2e4a17"
         Public Const Terrapene_Title As String = "c3062556-e0d2-4938-a00b-c1e0dcfeea44"
         Public Const TerrapeneSimulation_Title As String = "871d5bde-61c3-46b9-beb9-dff730a1af2b"
 

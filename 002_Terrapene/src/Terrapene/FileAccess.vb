@@ -418,6 +418,7 @@ Module FileAccess
             FileGet(FileNumber, strFileData)
             FileClose(FileNumber)
         Catch ex As Exception
+            FileClose(FileNumber)
 
             showErrorMessage(ex, createParameterObjectArray(Filename), Nothing, 0)
         End Try
@@ -467,10 +468,9 @@ Module FileAccess
             Else
 
                 If Len(data) > 0 Then
-                    Dim sr As StreamWriter
-                    sr = New StreamWriter(Filename)
-                    sr.Write(data)
-                    sr.Close()
+                    Using sr As New StreamWriter(Filename)
+                        sr.Write(data)
+                    End Using
                     Return 1
 
                 Else
@@ -689,7 +689,7 @@ Module FileAccess
             i = i + 1
             Dim fndpos = myString.LastIndexOf(".")
 
-            If Not (fndpos = -1) Then
+            If fndpos > myString.LastIndexOfAny(New Char() {"\"c, "/"c}) Then
                 localFilename = myString.Insert(fndpos, "(" & i.ToString & ")")
             Else
                 localFilename = myString & "(" & i.ToString & ")"
@@ -724,8 +724,9 @@ Module FileAccess
                     Return 0
                 Else
                     fs.Write(contents, 0, contents.Length)
+                    ' The download runs on the dialog's worker thread; the bar is set on its own.
                     If Not (progressControl Is Nothing) Then
-                        progressControl.Value += progressIncrement
+                        progressControl.BeginInvoke(New MethodInvoker(Sub() progressControl.Value += progressIncrement))
                     End If
 
                     ' DoEvents lets the progress bar repaint between blocking downloads, but it
@@ -852,7 +853,7 @@ Module FileAccess
             sAppCmdLine = ""
             lResponse = cmdExecute(sAltFile, sAppCmdLine)
             If lResponse = 1 Then
-                sMsg = liLanguageEngine.GetListItem("2ed5a125-6755-46e6-a590-606b4850c53a") & sFile.Substring(sFile.LastIndexOf("."))
+                sMsg = liLanguageEngine.GetListItem("2ed5a125-6755-46e6-a590-606b4850c53a") & sAltFile.Substring(sAltFile.LastIndexOf("."))
                 showMessage(sMsg, liLanguageEngine.GetListItem("64570395-9538-40b9-861d-242e032ff901"))
             End If
         Else

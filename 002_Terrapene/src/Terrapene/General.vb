@@ -109,12 +109,10 @@ Module General
             Dim objProcesses() As System.Diagnostics.Process = System.Diagnostics.Process.GetProcesses
             For Each objProc In objProcesses
                 ' Any other live process named "Terrapene" is brought to the front and this
-                ' instance ends. A match that has already exited also ends this instance.
+                ' instance ends. A match that has already exited is passed over.
                 If objProc.ProcessName = "Terrapene" And Not objProc.Id = gCurrentProcessID Then
                     If Not objProc.HasExited Then
                         AppActivate(objProc.Id)
-                        End
-                    Else
                         End
                     End If
                 End If
@@ -451,7 +449,7 @@ Module General
             lbSuccess = lckZip.OpenZip(filename)
 
             If Not lbSuccess = True Then
-                If lckZip.LastErrorText.IndexOf("password") And Not lckZip.Encryption = 0 Then
+                If Not lckZip.LastErrorText.IndexOf("password") = -1 Then
                     'the zip file is encrypted
                     lckZip.SetPassword(password)
                     If lckZip.OpenZip(filename) = True Then
@@ -515,13 +513,19 @@ Module General
             For i = 0 To fileList.NumChildren - 1
                 fileNode = fileList.GetChild(i)
                 If Not hashMatchesFile(fileNode.GetAttrValue("HashValue"), fileNode.GetAttrValue("LocalFilename")) Then
-                    gStandardsDownloadQueue.enqueue(fileNode, standardLanguagePriority(fileNode.GetAttrValue("LanguageID"), fileNode.GetAttrValue("CountryID")))
+                    SyncLock gStandardsDownloadQueue
+                        gStandardsDownloadQueue.enqueue(fileNode, standardLanguagePriority(fileNode.GetAttrValue("LanguageID"), fileNode.GetAttrValue("CountryID")))
+                    End SyncLock
                 End If
             Next
-            gStandardsDownloadQueue.prioritize(standardLanguagePriority(globalCurrentLanguageID, globalCurrentCountryID))
+            SyncLock gStandardsDownloadQueue
+                gStandardsDownloadQueue.prioritize(standardLanguagePriority(globalCurrentLanguageID, globalCurrentCountryID))
+            End SyncLock
 
             Do Until gStandardsDownloadQueue.isEmpty
-                fileNode = gStandardsDownloadQueue.dequeue
+                SyncLock gStandardsDownloadQueue
+                    fileNode = gStandardsDownloadQueue.dequeue
+                End SyncLock
                 System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(fileNode.GetAttrValue("LocalFilename")))
                 DownloadStandardFile(url, fileNode.GetAttrValue("LocalFilename"), fileNode.GetAttrValue("Filename"))
                 TerrapeneForms.MainForm.Invoke(New MethodInvoker(AddressOf standardFileDownloaded))
@@ -564,12 +568,12 @@ Module General
     End Function
 
     ''' <summary>
-    ''' Resume is called first so that a thread paused by pauseThread can receive the abort.
+    ''' A thread paused by pauseThread is resumed first so that it can receive the abort.
     ''' </summary>
     Public Sub abortThread(ByVal theThread As System.Threading.Thread)
         Try
             If theThread.IsAlive() Then
-                theThread.Resume()
+                If (theThread.ThreadState And Threading.ThreadState.Suspended) <> 0 Then theThread.Resume()
                 theThread.Abort()
             End If
         Catch ex As System.Threading.ThreadInterruptedException
@@ -1005,14 +1009,14 @@ Module General
         composition_string = ""
 
         For x As Integer = 0 To composition_length - 1
-            composition_character = Convert.ToInt32(gTerrapeneSupport.getCompositionShortValue(Convert.ToInt16(x)))
+            composition_character = Convert.ToInt32(gTerrapeneSupport.getCompositionShortValue(Convert.ToInt16(x))) And &HFFFF
             composition_character_hex = Hex(composition_character)
             'determine if the value is a unicode number or not
             If composition_character_hex.Length > 2 Then composition_entry_is_a_unicode_character = True Else composition_entry_is_a_unicode_character = False
             If composition_entry_is_a_unicode_character Then
-                composition_string = composition_string & ChrW(CLng("&h" & composition_character_hex.Substring(0, 4)))
+                composition_string = composition_string & ChrW(CLng("&h" & composition_character_hex))
             Else
-                composition_string = composition_string & Chr(CLng("&h" & composition_character_hex.Substring(0, 2)))
+                composition_string = composition_string & Chr(CLng("&h" & composition_character_hex))
             End If
         Next
         Return composition_string

@@ -116,10 +116,10 @@ Public Class arAnnotations
             txtProcessType.Text = "Management Processes:"
             ' "Management Processes:" is longer than "Core Processes:", so the next text box needs
             ' a larger offset to follow it.
-            txtBirdseed.Left = 2700 ' move the next text box to the right of this one
+            txtBirdseed.Left = 2700 / 1440 ' move the next text box to the right of this one (twips to inches)
         Else
             txtProcessType.Text = "Core Processes:"
-            txtBirdseed.Left = 1890 ' move the next text box to the right of this one
+            txtBirdseed.Left = 1890 / 1440 ' move the next text box to the right of this one (twips to inches)
         End If
 
     End Sub

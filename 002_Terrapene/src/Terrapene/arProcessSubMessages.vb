@@ -103,12 +103,12 @@ Namespace Terrapene
       CType(Me.subFinding.Report.DataSource, DataDynamics.ActiveReports.DataSources.XMLDataSource).LoadXML(tmpXML.GetXml())
       ' Stacks title, author line, date, text and finding from top to bottom, each starting at the
       ' previous top plus its height. E.g. a title at 0 with height 0.2 puts the author line at
-      ' 0.2.
+      ' 0.2. The "none" placeholder keeps the top of its 0.2 row.
       Me.lblCommentBy.Top = Me.txtMessageTitle.Top + Me.txtMessageTitle.Height
       ' The author name shares the line of its caption.
       Me.txtMessageUser.Top = Me.lblCommentBy.Top
       Me.txtUpdateDate.Top = Me.lblCommentBy.Top + Me.lblCommentBy.Height
-      Me.txtMessageText.Top = Me.txtUpdateDate.Top + Me.txtUpdateDate.Height
+      If ds.Field("@MessageText") <> "none" Then Me.txtMessageText.Top = Me.txtUpdateDate.Top + Me.txtUpdateDate.Height
       Me.subFinding.Top = Me.txtMessageText.Top + Me.txtMessageText.Height
 
       ' Row height is the text box's bottom plus a 0.2 margin; for "none" rows it stays at the 0.2

@@ -58,9 +58,12 @@ Friend Class frmCreatePackage
     End Sub
 
     Private Sub ckzip_OnWriteZipPercentDone(ByVal sender As Object, ByVal args As Chilkat.WriteZipPercentDoneEventArgs) Handles ckzip.OnWriteZipPercentDone
-        ' Maximum is 10000 from Load, so each percent is 100 steps; 37.5 percent gives 3750.
-        pb.Value = CInt(args.PercentDone * (pb.Maximum / 100))
-        System.Windows.Forms.Application.DoEvents()
+        ' Maximum is 10000 from Load, so each percent is 100 steps; 37.5 percent gives 3750. The
+        ' zip is written on the package thread, so the bar is set on the form's own thread.
+        Me.BeginInvoke(New MethodInvoker(Sub()
+                                             pb.Value = CInt(args.PercentDone * (pb.Maximum / 100))
+                                             System.Windows.Forms.Application.DoEvents()
+                                         End Sub))
     End Sub
 
     Private Sub frmCreatePackage_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
@@ -90,7 +93,7 @@ Friend Class frmCreatePackage
             If Not source.EndsWith(strDirSep) Then source &= strDirSep
             Dim projectID As String = If(offlineprojectid <> "", offlineprojectid, mProjectID)
 
-            lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_status_Process)
+            Me.BeginInvoke(New MethodInvoker(Sub() lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_status_Process)))
             Dim projects As New Chilkat.Xml
             projects.LoadXmlFile(source & "projects.txml")
             Dim project As Chilkat.Xml = projects.SearchForAttribute(Nothing, "Project", "ProjectID", projectID)
@@ -111,7 +114,7 @@ Friend Class frmCreatePackage
             saveString(staging & "projects.txml", package.GetXml())
             If customStandardsXMLString <> "" Then saveString(staging & "standards.txml", customStandardsXMLString)
 
-            lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_Status_Copy)
+            Me.BeginInvoke(New MethodInvoker(Sub() lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_Status_Copy)))
             Dim documents As New Chilkat.Xml
             documents.LoadXmlFile(source & "documents" & strDirSep & "documents.txml")
             For i As Integer = 0 To documents.NumChildrenHavingTag("Document") - 1
@@ -125,7 +128,7 @@ Friend Class frmCreatePackage
             Next
             saveString(staging & "documents" & strDirSep & "documents.txml", documents.GetXml())
 
-            lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_Status_Finalize)
+            Me.BeginInvoke(New MethodInvoker(Sub() lblStatus.Text = liLanguageEngine.GetListItem(clsLanguageClient.Form_CreatePackage_Status_Finalize)))
             deleteFile(filename)
             ckzip.NewZip(filename)
             ckzip.SetPassword(password)

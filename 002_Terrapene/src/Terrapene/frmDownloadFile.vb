@@ -144,14 +144,14 @@ Public Class frmDownloadFile
             If numParts = 0 Then
                 downloadFinished = True
                 globalDownloadReturnValue = 2
-                Me.DialogResult = Windows.Forms.DialogResult.OK
+                setResult(Windows.Forms.DialogResult.OK)
             Else
                 numBytesPerSegment = CType(pb.Maximum / numParts, Long)
                 retVal = downloadDocumentToFile(strURL, strFilename, docid, CType(numParts, Integer), pb, CType(numBytesPerSegment, Integer))
                 If retVal = 0 Then
                     downloadFinished = True
                     globalDownloadReturnValue = 2
-                    Me.DialogResult = Windows.Forms.DialogResult.OK
+                    setResult(Windows.Forms.DialogResult.OK)
                 Else
                     downloadFinished = True
                     'execute file
@@ -165,47 +165,55 @@ Public Class frmDownloadFile
                             globalDownloadReturnValue = 0
                         Catch ioex As Exception
                             globalDownloadReturnValue = 1
-                            Me.DialogResult = Windows.Forms.DialogResult.OK
+                            setResult(Windows.Forms.DialogResult.OK)
                             Return Nothing
                         End Try
                     Else
                         'this means that there was an error treated as a download failure
                         globalDownloadReturnValue = 3
-                        Me.DialogResult = Windows.Forms.DialogResult.OK
+                        setResult(Windows.Forms.DialogResult.OK)
                         Return Nothing
                     End If
                     If allowEdit = True Then
-                        lblDownload.Visible = False
-                        btnCancel.Visible = False
-                        pb.Visible = False
-                        btnDontUpdate.Visible = True
-                        btnUpdate.Visible = True
-                        lblMessage1.Visible = True
-                        lblMessage2.Visible = True
-                        Me.Width = 336
-                        Me.Height = 176
+                        Me.BeginInvoke(New MethodInvoker(Sub()
+                                                             lblDownload.Visible = False
+                                                             btnCancel.Visible = False
+                                                             pb.Visible = False
+                                                             btnDontUpdate.Visible = True
+                                                             btnUpdate.Visible = True
+                                                             lblMessage1.Visible = True
+                                                             lblMessage2.Visible = True
+                                                             Me.Width = 336
+                                                             Me.Height = 176
+                                                         End Sub))
                         globalExecutedDocID = docid
                         globalExecutedFile = strFilename
                         globalExecutedUploadURL = Replace(strURL, "download", "upload")
                     Else
-                        Me.DialogResult = Windows.Forms.DialogResult.OK
+                        setResult(Windows.Forms.DialogResult.OK)
                     End If
                 End If
             End If
             Return Nothing
         Catch threadex As System.Threading.ThreadAbortException
-            globalDownloadReturnValue = 4
+            ' Closing also ends a thread whose download has finished; its result stands.
+            If Not downloadFinished Then globalDownloadReturnValue = 4
             downloadFinished = True
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            setResult(Windows.Forms.DialogResult.OK)
             Return Nothing
         Catch ex As Exception
             showErrorMessage(ex, createParameterObjectArray(), Nothing, 0)
             globalDownloadReturnValue = 3
             downloadFinished = True
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            setResult(Windows.Forms.DialogResult.OK)
             Return Nothing
         End Try
     End Function
+
+    ''' <summary>Sets DialogResult on the form's own thread; the download thread calls this.</summary>
+    Private Sub setResult(ByVal result As DialogResult)
+        If IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(Sub() Me.DialogResult = result))
+    End Sub
 
 End Class
 End Namespace

@@ -582,7 +582,7 @@ Partial Friend Class frmMain
                         End If
                         ownerNode = Nothing
                         processNode.NewChild("QuestionAnswer", "").AddAttribute("AnswerResponse", ownerID)
-                        tmpProcessNode = reportXML.SearchForAttribute(tmpProcessNode, "Process", "ProcessID", processID)
+                        tmpProcessNode = processMap.SearchForAttribute(tmpProcessNode, "Process", "ProcessID", processID)
                     Loop
 
 

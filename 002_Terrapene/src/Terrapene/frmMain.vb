@@ -93,6 +93,7 @@ Partial Friend Class frmMain
 				components.Dispose()
 			End If
 		End If
+		MyBase.Dispose(Disposing)
 	End Sub
 
 	Public Sub New()

@@ -58,15 +58,17 @@ Public Class frmUploadFile
 
             Dim strCurPath As String = System.IO.Path.GetTempPath & "ServerUpload"
             Dim extractString As String = System.IO.Path.GetFileName(filename)
-            lblFilename.Text = liLanguageEngine.GetListItem("4358a142-a809-4361-8cf6-165c64448791") & " " & extractString
-            lblStatus.Text = liLanguageEngine.GetListItem("116b0798-22fa-42bb-ac2c-5057925799d2")
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 lblFilename.Text = liLanguageEngine.GetListItem("4358a142-a809-4361-8cf6-165c64448791") & " " & extractString
+                                                 lblStatus.Text = liLanguageEngine.GetListItem("116b0798-22fa-42bb-ac2c-5057925799d2")
+                                             End Sub))
 
             LenFile = FileLen(filename)
 
             ' Progress is on a scale of 0 to 1000000, set on Activated before the thread starts. A
             ' 512 KB file is 4 parts, so each adds 250000. A 300 KB file is 2.34 parts, so each
             ' adds about 427350, and the third part is clamped by updateProgress.
-            ProgToInc = pb.Maximum / (LenFile / bufSize)
+            If LenFile > 0 Then ProgToInc = pb.Maximum / (LenFile / bufSize)
 
 
             'open the file for reading
@@ -90,16 +92,17 @@ Public Class frmUploadFile
                 wcUpload.Headers.Add("Content-Type", "application/octet-stream ")
                 ' Until the first part is sent, Cancel stays disabled, and the closing handler
                 ' then refuses to close without asking.
-                btn_Cancel.Enabled = True
+                Me.BeginInvoke(New MethodInvoker(Sub() btn_Cancel.Enabled = True))
                 Dim strReply As String = System.Text.Encoding.ASCII.GetString(wcUpload.UploadData(fullURLpart, "POST", buf))
-                updateProgress(ProgToInc)
+                Me.BeginInvoke(New Action(Of Long)(AddressOf updateProgress), ProgToInc)
                 ' The server must answer each part with exactly "DONE" in ASCII. Any other reply
                 ' stops the upload with Abort.
                 If strReply <> "DONE" Then
                     ' Set uploadFinished before DialogResult, because setting DialogResult closes
-                    ' the form and the closing handler must not ask to abort.
+                    ' the form and the closing handler must not ask to abort. The result is set on
+                    ' the form's own thread.
                     uploadFinished = True
-                    Me.DialogResult = Windows.Forms.DialogResult.Abort
+                    setResult(Windows.Forms.DialogResult.Abort)
                     Throw New Exception("File failed to upload.  Error information: " & strReply)
                 Else
                     ' The next part is read only after a DONE. An empty read ends the loop, so an
@@ -116,21 +119,21 @@ Public Class frmUploadFile
             br.Close()
             fs.Close()
             uploadFinished = True
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            setResult(Windows.Forms.DialogResult.OK)
 
 
         Catch wex As Net.WebException
             ' Network failures and aborts both report Cancel. Only a rejected part or another
             ' error reports Abort.
             uploadFinished = True
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            setResult(Windows.Forms.DialogResult.Cancel)
         Catch ex As System.Threading.ThreadAbortException
             uploadFinished = True
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            setResult(Windows.Forms.DialogResult.Cancel)
         Catch ex As Exception
             showErrorMessage(ex, createParameterObjectArray(), Nothing, 0)
             uploadFinished = True
-            Me.DialogResult = Windows.Forms.DialogResult.Abort
+            setResult(Windows.Forms.DialogResult.Abort)
         Finally
             ' clean up if necessary
             If Not fs Is Nothing Then
@@ -142,6 +145,13 @@ Public Class frmUploadFile
         End Try
 
     End Function
+
+    ''' <summary>
+    ''' Sets DialogResult on the form's own thread; the upload thread calls this.
+    ''' </summary>
+    Private Sub setResult(ByVal result As DialogResult)
+        If IsHandleCreated Then Me.BeginInvoke(New MethodInvoker(Sub() Me.DialogResult = result))
+    End Sub
 
     ''' <summary>
     ''' Init form and icons.

@@ -19,8 +19,9 @@ Module mHTTP
             iStart = iStart + 3
         End If
 
-        ' Do we have a port
+        ' Do we have a port (a colon before the host's end; one after it belongs to the path)
         iEnd = InStr(iStart, strURL, ":")
+        If iEnd > InStr(iStart, strURL & "/", "/") Then iEnd = 0
 
         If iEnd = 0 Then
             If LCase(GetProtoFromURL(strURL)) = "https" Then
@@ -96,8 +97,9 @@ Module mHTTP
             iStart = iStart + 3
         End If
 
-        ' Do we have a port
+        ' Do we have a port (a colon before the host's end; one after it belongs to the path)
         iEnd = InStr(iStart, strURL, ":")
+        If iEnd > InStr(iStart, strURL & "/", "/") Then iEnd = 0
 
         If iEnd = 0 Then
             iEnd = InStr(iStart, strURL, "/")

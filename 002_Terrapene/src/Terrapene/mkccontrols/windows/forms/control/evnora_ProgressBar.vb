@@ -66,9 +66,9 @@ Public Property Minimum() As Integer
         Set(ByVal Value As Integer)
             If Value < 0 Then
                 min = 0
-            End If
-
-            If Value > max Then
+            ElseIf Value > max Then
+                min = max
+            Else
                 min = Value
             End If
 
@@ -126,8 +126,9 @@ Public Property Value() As Integer
             ' Bar width is proportional to the value's place in the range. With a width of 150 and
             ' a range of 0 to 10000, a value of 2500 gives 150 * 0.25 = 37.5, which
             ' Convert.ToInt32 rounds to the even 38.
-            newValueRegion.Width = Convert.ToInt32(newValueRegion.Width * CDec((val - min) / (max - min)))
-            oldValueRegion.Width = Convert.ToInt32(oldValueRegion.Width * CDec((oldValue - min) / (max - min)))
+            ' An empty range (max = min) draws no bar.
+            newValueRegion.Width = If(max = min, 0, Convert.ToInt32(newValueRegion.Width * CDec((val - min) / (max - min))))
+            oldValueRegion.Width = If(max = min, 0, Convert.ToInt32(oldValueRegion.Width * CDec((oldValue - min) / (max - min))))
 
             ' Only the strip between the old and new bar ends is repainted, from the shorter width
             ' to the longer, across the full height. If both widths are equal the area is empty
@@ -165,13 +166,14 @@ Public Property ProgressBarColor() As Color
     ''' Bar width depends on the client width, so the whole control is repainted on resize.
     ''' </summary>
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
+        MyBase.OnResize(e)
         Invalidate()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         Dim g As Graphics = e.Graphics
         Dim barBrush As New SolidBrush(barColor)
-        Dim ratio As Decimal = CDec((val - min) / (max - min))
+        Dim ratio As Decimal = If(max = min, 0D, CDec((val - min) / (max - min)))
 
         Dim valueRectangle As Rectangle = ClientRectangle
         valueRectangle.Width = Convert.ToInt32(valueRectangle.Width * ratio)
@@ -188,7 +190,6 @@ Public Property ProgressBarColor() As Color
         End If
 
         barBrush.Dispose()
-        g.Dispose()
     End Sub
 
     ''' <summary>
