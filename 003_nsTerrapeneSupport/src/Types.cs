@@ -34,7 +34,7 @@ public struct tagCOMPOSITIONFORM
 }
 
 /// <summary>The composition buffer: UTF-16 units of the current composition.</summary>
-public unsafe struct a
+public unsafe struct CompositionBuffer
 {
     public fixed short buf[256];
 }

@@ -5,7 +5,7 @@ namespace nsTerrapeneSupport
 
 
         short len;
-        a mainBuf;
+        CompositionBuffer mainBuf;
         unsafe HIMC__* hIMC;
         int isEnabled;
         unsafe HIMC__* oldHIMC;
@@ -43,24 +43,24 @@ namespace nsTerrapeneSupport
              * force the composition to end
             */
 
-            hIMC = Module.ImmGetContext(HWnd);
+            hIMC = NativeMethods.ImmGetContext(HWnd);
 
             // Returns 1 only when a composition could have been in progress, otherwise 0.
-            if (Module.ImmGetOpenStatus(hIMC) != 0)
+            if (NativeMethods.ImmGetOpenStatus(hIMC) != 0)
             {
 
-                Module.ImmSetOpenStatus(hIMC, 0);
+                NativeMethods.ImmSetOpenStatus(hIMC, 0);
                 // Closing and reopening the input method drops any pending composition while
                 // leaving it on for the next keystroke.
-                Module.ImmSetOpenStatus(hIMC, 1);
+                NativeMethods.ImmSetOpenStatus(hIMC, 1);
                 // The context must be released on both paths, since ImmGetContext was called
                 // before the status check.
-                Module.ImmReleaseContext(HWnd, hIMC);
+                NativeMethods.ImmReleaseContext(HWnd, hIMC);
 
                 return 1;
 
             }
-            Module.ImmReleaseContext(HWnd, hIMC);
+            NativeMethods.ImmReleaseContext(HWnd, hIMC);
             return 0;
         }
 
@@ -91,7 +91,7 @@ namespace nsTerrapeneSupport
                 {
 
                     /* turn it on */
-                    Module.ImmAssociateContext(HWnd, oldHIMC);
+                    NativeMethods.ImmAssociateContext(HWnd, oldHIMC);
 
                 }
 
@@ -108,12 +108,12 @@ namespace nsTerrapeneSupport
                      * need to turn off IME this window 
                      * and remember it
                     */
-                    oldHIMC = Module.ImmGetContext(HWnd);
+                    oldHIMC = NativeMethods.ImmGetContext(HWnd);
 
                     // With no context associated, the window gets plain keystrokes and no
                     // composition.
-                    Module.ImmAssociateContext(HWnd, null);
-                    Module.ImmReleaseContext(HWnd, oldHIMC);
+                    NativeMethods.ImmAssociateContext(HWnd, null);
+                    NativeMethods.ImmReleaseContext(HWnd, oldHIMC);
 
 
                 }
@@ -130,9 +130,9 @@ namespace nsTerrapeneSupport
         {
 
             // Read-and-clear, so each ending by Enter is reported only once.
-            var b = bCompositionEndedViaEnter;
+            var ended = bCompositionEndedViaEnter;
             bCompositionEndedViaEnter = 0;
-            return b;
+            return ended;
 
 
         }
@@ -171,12 +171,12 @@ namespace nsTerrapeneSupport
                 if (WParam == VK_RETURN || (WParam == VK_PROCESSKEY && ((LParam >> 16) & 0xFF) == ENTER_SCANCODE))
                 {
 
-                    hIMC = Module.ImmGetContext(HWnd);
-                    if (Module.ImmGetCompositionStringW(hIMC, GCS_COMPSTR, null, 0) > 0)
+                    hIMC = NativeMethods.ImmGetContext(HWnd);
+                    if (NativeMethods.ImmGetCompositionStringW(hIMC, GCS_COMPSTR, null, 0) > 0)
                     {
                         bCompositionEndedViaEnter = 1;
                     }
-                    Module.ImmReleaseContext(HWnd, hIMC);
+                    NativeMethods.ImmReleaseContext(HWnd, hIMC);
 
                 }
                 return 0;
@@ -187,13 +187,13 @@ namespace nsTerrapeneSupport
             {
 
                 /* put the composition window after the text of the movie's text field */
-                hIMC = Module.ImmGetContext(HWnd);
+                hIMC = NativeMethods.ImmGetContext(HWnd);
                 tagCOMPOSITIONFORM cf = new tagCOMPOSITIONFORM();
-                Module.ImmGetCompositionWindow(hIMC, &cf);
+                NativeMethods.ImmGetCompositionWindow(hIMC, &cf);
                 cf.dwStyle = CFS_POINT;
                 cf.ptCurrentPos.x = textX + textWidth;
-                Module.ImmSetCompositionWindow(hIMC, &cf);
-                Module.ImmReleaseContext(HWnd, hIMC);
+                NativeMethods.ImmSetCompositionWindow(hIMC, &cf);
+                NativeMethods.ImmReleaseContext(HWnd, hIMC);
                 return 0;
 
             }
@@ -206,13 +206,13 @@ namespace nsTerrapeneSupport
                  * characters reach the movie only through the composition string
                 */
                 uint index = (LParam & GCS_RESULTSTR) != 0 ? GCS_RESULTSTR : GCS_COMPSTR;
-                hIMC = Module.ImmGetContext(HWnd);
+                hIMC = NativeMethods.ImmGetContext(HWnd);
                 fixed (short* p = mainBuf.buf)
                 {
-                    int bytes = Module.ImmGetCompositionStringW(hIMC, index, p, (uint)sizeof(a));
+                    int bytes = NativeMethods.ImmGetCompositionStringW(hIMC, index, p, (uint)sizeof(CompositionBuffer));
                     len = (short)(bytes > 0 ? bytes / 2 : 0);
                 }
-                Module.ImmReleaseContext(HWnd, hIMC);
+                NativeMethods.ImmReleaseContext(HWnd, hIMC);
                 return index == GCS_RESULTSTR ? 1 : 2;
 
             }

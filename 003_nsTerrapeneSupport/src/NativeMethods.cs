@@ -5,7 +5,7 @@ using System.Security;
 /// <summary>
 /// Entry points of the Windows input method manager (imm32), declared with pointer handles.
 /// </summary>
-class Module
+class NativeMethods
 {
     /// <summary>
     /// PreserveSig returns the raw result, so failure shows up as zero or null and never as an
@@ -17,7 +17,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static int ImmReleaseContext(
-    HWND__* p0, HIMC__* p1);
+    HWND__* hWnd, HIMC__* hIMC);
 
     [DllImport("imm32.dll")]
     [MethodImpl(
@@ -25,7 +25,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static int ImmGetCompositionStringW(
-    HIMC__* p0, uint p1, void* p2, uint p3);
+    HIMC__* hIMC, uint dwIndex, void* lpBuf, uint dwBufLen);
 
 
     /// <summary>
@@ -37,7 +37,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static HIMC__* ImmGetContext(
-    HWND__* p0);
+    HWND__* hWnd);
 
 
     [DllImport("imm32.dll")]
@@ -46,7 +46,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static int ImmSetCompositionWindow(
-    HIMC__* p0, tagCOMPOSITIONFORM* p1);
+    HIMC__* hIMC, tagCOMPOSITIONFORM* lpCompForm);
 
     [DllImport("imm32.dll")]
     [MethodImpl(
@@ -54,7 +54,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static int ImmGetCompositionWindow(
-    HIMC__* p0, tagCOMPOSITIONFORM* p1);
+    HIMC__* hIMC, tagCOMPOSITIONFORM* lpCompForm);
 
     [DllImport("imm32.dll")]
     [MethodImpl(
@@ -62,7 +62,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static int ImmSetOpenStatus(
-    HIMC__* p0, int p1);
+    HIMC__* hIMC, int fOpen);
 
     [DllImport("imm32.dll")]
     [MethodImpl(
@@ -70,7 +70,7 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static int ImmGetOpenStatus(
-    HIMC__* p0);
+    HIMC__* hIMC);
 
     /// <summary>
     /// Returns the context that was associated before; passing null removes the association.
@@ -81,6 +81,6 @@ class Module
     MethodImplOptions.PreserveSig)]
     [SuppressUnmanagedCodeSecurity]
     unsafe public extern static HIMC__* ImmAssociateContext(
-    HWND__* p0, HIMC__* p1);
+    HWND__* hWnd, HIMC__* hIMC);
     
 }
