@@ -421,21 +421,20 @@ Public Class clsLanguageInterface
                 Dim aNewVals As ArrayList
                 Dim iIdx As Integer
                 Dim lIdx As Integer
-                Dim ub As Integer
-                Dim iProgressItems() As String
-                Dim c As Char = ","
+                Dim iCount As Integer
+                Dim aColIDs() As String
 
-                iProgressItems = sColID.Split(c)
+                aColIDs = sColID.Split(","c)
 
                 aNewIds = New ArrayList
                 aNewVals = New ArrayList
 
-                For lIdx = 0 To iProgressItems.Length - 1
+                For lIdx = 0 To aColIDs.Length - 1
                     'Put each collection of values into arrays.
                     If GetCollectionOfTerms = True Then
                         ' After the first failed collection the rest are skipped, and the ByRef
                         ' output arrays are left as the caller passed them.
-                        GetCollectionOfTerms = m_engine.GetCollectionOfTerms(iProgressItems(lIdx), JunkIDs, JunkVals)
+                        GetCollectionOfTerms = m_engine.GetCollectionOfTerms(aColIDs(lIdx), JunkIDs, JunkVals)
                         ' A collection that returns Nothing values counts as a failure. An empty
                         ' array is accepted and adds nothing.
                         If GetCollectionOfTerms = True And JunkVals Is Nothing = False Then
@@ -456,12 +455,12 @@ Public Class clsLanguageInterface
                 Next
                 'convert our new Id's and Values into arrays for the call back to the user.
                 If GetCollectionOfTerms = False Then Exit Function
-                ub = aNewVals.Count
+                iCount = aNewVals.Count
 
-                ReDim aIds(ub - 1)
-                ReDim aVals(ub - 1)
+                ReDim aIds(iCount - 1)
+                ReDim aVals(iCount - 1)
 
-                For lIdx = 0 To ub - 1
+                For lIdx = 0 To iCount - 1
                     aIds(lIdx) = aNewIds(lIdx)
                     aVals(lIdx) = aNewVals(lIdx)
                 Next
