@@ -144,38 +144,38 @@ Public Class frmAbout
     Private Sub BuildVersionList()
 
         Dim sFileVersionInfo As String
-        Dim sMinedexDir As String
+        Dim sCommonFilesDir As String
         Dim sPath As String
-        Dim s As Char
+        Dim cDirSep As Char
 
         'Set the slash
-        s = Path.DirectorySeparatorChar
+        cDirSep = Path.DirectorySeparatorChar
 
-        'Get the minedex directory
-        sMinedexDir = Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
+        'Get the common program files directory
+        sCommonFilesDir = Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
 
         'Add clr version
         lstVersion.Items.Add("CLR Version: " + ControlChars.Tab + Environment.Version.ToString())
         sVersions = "CLR Version: " + ControlChars.Tab + Environment.Version.ToString() + Microsoft.VisualBasic.vbCrLf
 
         'Get plengine version
-        sFileVersionInfo = GetFileVersionInfo(sMinedexDir + s + "Minedex International" + s + "PLEngine.dll")
+        sFileVersionInfo = GetFileVersionInfo(sCommonFilesDir + cDirSep + "Minedex International" + cDirSep + "PLEngine.dll")
         lstVersion.Items.Add("PLEngine.dll: " + ControlChars.Tab + sFileVersionInfo)
         sVersions = sVersions + "PLEngine.dll: " + ControlChars.Tab + sFileVersionInfo + Microsoft.VisualBasic.vbCrLf
 
         'Get the agent version
-        sFileVersionInfo = GetFileVersionInfo(sMinedexDir + s + "InstallShield" + s + "UpdateService" + s + "agent.exe")
+        sFileVersionInfo = GetFileVersionInfo(sCommonFilesDir + cDirSep + "InstallShield" + cDirSep + "UpdateService" + cDirSep + "agent.exe")
         lstVersion.Items.Add("Agent.exe: " + ControlChars.Tab + sFileVersionInfo)
         sVersions = sVersions + "Agent.exe: " + ControlChars.Tab + sFileVersionInfo + Microsoft.VisualBasic.vbCrLf
 
         'Get the Update Service version
-        sPath = System.Windows.Forms.Application.StartupPath + s + "UpdateService.dll"
+        sPath = System.Windows.Forms.Application.StartupPath + cDirSep + "UpdateService.dll"
         sFileVersionInfo = GetFileVersionInfo(sPath)
         lstVersion.Items.Add("UpdateService.dll: " + ControlChars.Tab + sFileVersionInfo)
         sVersions = sVersions + "UpdateService.dll: " + ControlChars.Tab + sFileVersionInfo + Microsoft.VisualBasic.vbCrLf
 
         'Get the web download version
-        sPath = System.Windows.Forms.Application.StartupPath + s + "WebDownload.dll"
+        sPath = System.Windows.Forms.Application.StartupPath + cDirSep + "WebDownload.dll"
         sFileVersionInfo = GetFileVersionInfo(sPath)
         lstVersion.Items.Add("WebDownload.dll: " + ControlChars.Tab + sFileVersionInfo)
         sVersions = sVersions + "WebDownload.dll: " + ControlChars.Tab + sFileVersionInfo
