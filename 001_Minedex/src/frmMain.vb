@@ -523,8 +523,8 @@ Public Class frmMain
 #Region " Help Menu "
 
     Private Sub mnuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpAbout.Click
-        Dim X As New frmAbout()
-        X.ShowDialog(Me)
+        Dim objAbout As New frmAbout()
+        objAbout.ShowDialog(Me)
 
     End Sub
 
