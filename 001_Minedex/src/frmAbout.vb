@@ -33,9 +33,7 @@ Public Class frmAbout
     End Sub
 
     Private Sub lnkCompanyVal_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        Dim targetURL As String
-        targetURL = CStr(e.Link.LinkData)
-        System.Diagnostics.Process.Start(targetURL)
+        System.Diagnostics.Process.Start(CStr(e.Link.LinkData))
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCopy.Click
