@@ -43,7 +43,7 @@ Friend Class frmAbout
 		End Try
 	End Sub
 
-	Private Sub Text1_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCopyrightInfo.Enter
+	Private Sub txtCopyrightInfo_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCopyrightInfo.Enter
 		cmdOK.Focus()
 	End Sub
 
