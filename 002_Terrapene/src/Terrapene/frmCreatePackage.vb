@@ -43,9 +43,7 @@ Friend Class frmCreatePackage
             'do nothing
 
         Catch ex As Exception
-            Dim args As Object() = Nothing
-            Dim [paramArray] As Object() = createParameterObjectArray()
-            showErrorMessage(ex, [paramArray], args, 0)
+            showErrorMessage(ex, createParameterObjectArray(), Nothing, 0)
         End Try
     End Sub
 
