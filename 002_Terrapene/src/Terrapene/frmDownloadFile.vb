@@ -25,7 +25,7 @@ Public Class frmDownloadFile
         TerrapeneFormsClass.DownloadForm.DownloadFile()
     End Sub
 
-    Private Sub frmUploadForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmDownloadFile_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         'start thread
         If formActivatedOnce = False Then
             pb.Maximum = 1000000
@@ -45,7 +45,7 @@ Public Class frmDownloadFile
         Application.DoEvents()
     End Sub
 
-    Private Sub frmUpload_OnClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmDownloadFile_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If Not downloadFinished Then
             pauseThread(downloadThread)
             If MessageBox.Show(liLanguageEngine.GetListItem("b5d3a04c-e2ce-447d-bf5b-552f7c88583d"), liLanguageEngine.GetListItem("651f5c8e-a789-4ece-a01d-894576f0e557"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
