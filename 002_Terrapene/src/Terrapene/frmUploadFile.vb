@@ -48,7 +48,7 @@ Public Class frmUploadFile
 
         Dim wcUpload As New Net.WebClient 'instantiate a web client to upload file
         Dim buf() As Byte                ' Temporary buffer
-        Dim actualRead As Long = 1       ' How much data has actually been read
+        Dim partNumber As Long = 1       ' Number of the part being sent
         Dim LenFile As Long
         Dim br As BinaryReader
         Dim fs As System.IO.FileStream
@@ -86,7 +86,7 @@ Public Class frmUploadFile
 
                 ' Parts are numbered from 1. fullURL must already hold a query string, since
                 ' "&part=" is appended.
-                Dim fullURLpart As String = fullURL & "&part=" & actualRead.ToString
+                Dim fullURLpart As String = fullURL & "&part=" & partNumber.ToString
 
                 'Tell the server what kind of file we upload
                 wcUpload.Headers.Add("Content-Type", "application/octet-stream ")
@@ -110,7 +110,7 @@ Public Class frmUploadFile
                     buf = br.ReadBytes(bufSize)
                 End If
 
-                actualRead += 1
+                partNumber += 1
 
             End While
 
@@ -156,7 +156,7 @@ Public Class frmUploadFile
     ''' <summary>
     ''' Init form and icons.
     ''' </summary>
-    Private Sub frmUploadForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmUploadFile_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' Activated fires every time the form regains focus, so this guard makes sure only one
         ' upload thread starts.
         If formActivatedOnce = False Then
