@@ -16,10 +16,10 @@ Partial Friend Class frmLog
         AddHandler chkEvent.CheckedChanged, AddressOf chkEvent_CheckedChanged
         ' Both events are wired, so the handler runs on each value change and again when focus
         ' leaves.
-        AddHandler txtMaxLog.Leave, AddressOf txtMaxLog_ValueChanged2
+        AddHandler txtMaxLog.Leave, AddressOf txtMaxLog_Leave
         AddHandler txtMaxLog.ValueChanged, AddressOf txtMaxLog_ValueChanged
-        AddHandler txtTotalMaxLog.Leave, AddressOf txtMaxLength_ValueChanged2
-        AddHandler txtTotalMaxLog.ValueChanged, AddressOf txtMaxLength_ValueChanged
+        AddHandler txtTotalMaxLog.Leave, AddressOf txtTotalMaxLog_Leave
+        AddHandler txtTotalMaxLog.ValueChanged, AddressOf txtTotalMaxLog_ValueChanged
         AddHandler chkError.CheckedChanged, AddressOf chkError_CheckedChanged
         AddHandler chkCommon.CheckedChanged, AddressOf chkCommon_CheckedChanged
     End Sub
@@ -192,13 +192,13 @@ Partial Friend Class frmLog
     Private Sub txtMaxLog_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Call refreshLog(False)
     End Sub
-    Private Sub txtMaxLog_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtMaxLog_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
         Call refreshLog(False)
     End Sub
-    Private Sub txtMaxLength_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTotalMaxLog_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Call refreshLog(False)
     End Sub
-    Private Sub txtMaxLength_ValueChanged2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTotalMaxLog_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
         Call refreshLog(False)
     End Sub
 End Class
