@@ -56,7 +56,7 @@ Partial Friend Class frmLog
             m_logValue = sf.GetVariable("_root.logObj." & m_logidx.ToString & ".logValue")
             m_logLevel = CInt(sf.GetVariable("_root.logObj." & m_logidx.ToString & ".logLevel"))
             timestamp = sf.GetVariable("_root.logObj." & m_logidx.ToString & ".timestamp")
-            addLog(New clsLogObj(m_logValue, Int(m_logLevel), timestamp))
+            addLog(New clsLogObj(m_logValue, m_logLevel, timestamp))
         Next m_logidx
         updateLogText()
 
