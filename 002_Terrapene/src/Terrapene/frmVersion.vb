@@ -151,8 +151,7 @@ Public Class frmVersion
     Private Function GetFileVersionInfo(ByVal sFilename As String) As String
         Try
             Dim fvi As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(sFilename)
-            Dim sVersion As String = CStr(fvi.FileMajorPart) + "." + CStr(fvi.FileMinorPart) + "." + CStr(fvi.FileBuildPart) + "." + CStr(fvi.FilePrivatePart)
-            Return sVersion
+            Return CStr(fvi.FileMajorPart) + "." + CStr(fvi.FileMinorPart) + "." + CStr(fvi.FileBuildPart) + "." + CStr(fvi.FilePrivatePart)
         Catch ex As Exception
             Return ""
         End Try
@@ -173,7 +172,7 @@ Public Class frmVersion
         If lSpeed < 1000 Then
             sTempValue = lSpeed.ToString() + " MHz"
         Else
-            dblTemp = CDbl(lSpeed / 1000)
+            dblTemp = lSpeed / 1000
             sTempValue = dblTemp.ToString() + " GHz"
         End If
 
