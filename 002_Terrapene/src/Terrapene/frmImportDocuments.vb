@@ -86,7 +86,7 @@ Public Class frmImportDocuments
     ''' The worker. documentString lists the documents as Document rows (as in a package's
     ''' documents.txml) under one root, each DocumentLink the url-encoded path of a local file.
     ''' Each gets a DocumentID (a new GUID unless it has one). Online it is uploaded to ServerPath,
-    ''' the upload URL, by uploadFile; offline it is copied to ServerPath\DocumentIDile name and
+    ''' the upload URL, by uploadFile; offline it is copied to ServerPath\DocumentID\file name and
     ''' DocumentLink points at the copy. importDocumentsXMLString hands back the list, each Document
     ''' with DocumentID, NumParts (128 KiB parts, as uploaded) and ErrorType (uploadFile's codes: 0
     ''' imported, 1 missing, 2 larger than maxUpload, 3 empty, 4 failed, 5 cancelled).
