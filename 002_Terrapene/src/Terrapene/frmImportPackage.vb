@@ -67,13 +67,13 @@ Partial Friend Class frmImportPackage
 	Function CheckIfValidPackage() As Boolean
         Dim ValidXml As Boolean = False
         Dim projectID As String
-        Dim global_XML As Chilkat.Xml = New Chilkat.Xml()
+        Dim xmlProjects As Chilkat.Xml = New Chilkat.Xml()
         Dim projectdir = ckzip.GetDirectoryAsXML()
         ' Any failure here means "not a valid package": a missing projects.txml, unreadable XML,
         ' no first child or no ProjectID. The handler only clears the error and returns False.
         On Error GoTo ERR_CHECKIFVALIDPACKAGE
-        global_XML.LoadXml(contentInflate(ckzip.GetEntryByName("projects.txml")))
-        projectID = global_XML.FirstChild.GetAttrValue("ProjectID")
+        xmlProjects.LoadXml(contentInflate(ckzip.GetEntryByName("projects.txml")))
+        projectID = xmlProjects.FirstChild.GetAttrValue("ProjectID")
         ' 36 is the length of a hyphenated GUID string, so the check is on length only.
         If projectID.Length = 36 Then
             ValidXml = True
@@ -108,9 +108,9 @@ ERR_CHECKIFVALIDPACKAGE:
         Dim xmlFileTreeNodeContent, xmlDirTreeNodeName, xmlSubDirTreeNodeName As String
         Dim intx, inty, zipEntryProgress, docEntryProgress As Integer
         Dim ProgressStep As Integer
-        Dim docsrowid As String
-        Dim docrowid As String
-        Dim objValidator As Integer
+        Dim subDirDocumentLink As String
+        Dim documentLink As String
+        Dim extractResult As Integer
 
         Try
             xmlDirTree = New Chilkat.Xml
@@ -133,13 +133,13 @@ ERR_CHECKIFVALIDPACKAGE:
                     If xmlFileTreeNodeContent.ToLower() <> "projects.txml" AndAlso IsWithinFolder(strDest, xmlFileTreeNodeContent) Then
                         'Unpack file to temp folder
                         lblProgress.Text = liLanguageEngine.GetListItem("ff29782f-c2fc-4e3a-bdea-8f3f18160747") & " " & xmlFileTreeNodeContent
-                        objValidator = extractItemFromZip(ckzip, xmlFileTreeNodeContent, strDest)
+                        extractResult = extractItemFromZip(ckzip, xmlFileTreeNodeContent, strDest)
                         ' extractItemFromZip returns 1 on success. Any other value stops the
                         ' import and is passed back to the caller, with gFailedFilename naming the
                         ' file.
-                        If objValidator <> 1 Then '1 = Success
+                        If extractResult <> 1 Then '1 = Success
                             gFailedFilename = xmlFileTreeNodeContent
-                            extractZipToFolder = objValidator
+                            extractZipToFolder = extractResult
                             Exit Function
                         End If
                     End If
@@ -148,10 +148,10 @@ ERR_CHECKIFVALIDPACKAGE:
 
                 ' documents.txml is extracted before the directory loop because its Document
                 ' entries supply the title and link IDs for each extracted file.
-                objValidator = extractItemFromZip(ckzip, "documents" & strDirSep & "documents.txml", strDest)
-                If objValidator <> 1 Then '1 = Success
+                extractResult = extractItemFromZip(ckzip, "documents" & strDirSep & "documents.txml", strDest)
+                If extractResult <> 1 Then '1 = Success
                     gFailedFilename = "documents.txml"
-                    extractZipToFolder = objValidator
+                    extractZipToFolder = extractResult
                     Exit Function
                 End If
                 xmlDocuments.LoadXmlFile(strDest & "documents" & strDirSep & "documents.txml")
@@ -176,9 +176,9 @@ ERR_CHECKIFVALIDPACKAGE:
                             ' wins. This is a substring match, so a short name can match a longer
                             ' link.
                             For zipEntryProgress = 0 To xmlDocuments.NumChildrenHavingTag("Document") - 1
-                                docrowid = UrlDecode(xmlDocuments.GetNthChildWithTag("Document", zipEntryProgress).GetAttrValue("DocumentLink"))
-                                If docrowid IsNot Nothing Then
-                                    If docrowid.IndexOf(xmlFileTreeNodeContent) <> -1 Then
+                                documentLink = UrlDecode(xmlDocuments.GetNthChildWithTag("Document", zipEntryProgress).GetAttrValue("DocumentLink"))
+                                If documentLink IsNot Nothing Then
+                                    If documentLink.IndexOf(xmlFileTreeNodeContent) <> -1 Then
                                         xmlDocumentNode = xmlDocuments.GetNthChildWithTag("Document", zipEntryProgress)
                                         Exit For
                                     End If
@@ -186,16 +186,16 @@ ERR_CHECKIFVALIDPACKAGE:
                             Next zipEntryProgress
                             lblProgress.Text = liLanguageEngine.GetListItem("ff29782f-c2fc-4e3a-bdea-8f3f18160747") & " " & xmlDirTreeNodeName & strDirSep & xmlFileTreeNodeContent
                             If xmlDocumentNode IsNot Nothing Then
-                                objValidator = extractItemFromZip(ckzip, xmlDirTreeNodeName & strDirSep & xmlFileTreeNodeContent, strDest, UrlDecode(xmlDocumentNode.GetAttrValue("Title")), xmlDocumentNode.GetAttrValue("fkTurtleBoxID"), xmlDocumentNode.GetAttrValue("fkTurtleBoxSectionID"), xmlDocumentNode.GetAttrValue("fkProcessID"))
+                                extractResult = extractItemFromZip(ckzip, xmlDirTreeNodeName & strDirSep & xmlFileTreeNodeContent, strDest, UrlDecode(xmlDocumentNode.GetAttrValue("Title")), xmlDocumentNode.GetAttrValue("fkTurtleBoxID"), xmlDocumentNode.GetAttrValue("fkTurtleBoxSectionID"), xmlDocumentNode.GetAttrValue("fkProcessID"))
                             Else
-                                objValidator = extractItemFromZip(ckzip, xmlDirTreeNodeName & strDirSep & xmlFileTreeNodeContent, strDest)
+                                extractResult = extractItemFromZip(ckzip, xmlDirTreeNodeName & strDirSep & xmlFileTreeNodeContent, strDest)
                             End If
-                            If objValidator <> 1 Then
+                            If extractResult <> 1 Then
                                 ' Failures inside the "documents" folder are ignored and the loop
                                 ' continues. Failures in any other folder stop the import.
                                 If xmlDirTreeNodeName.ToLower <> "documents" Then
                                     gFailedFilename = xmlFileTreeNodeContent
-                                    extractZipToFolder = objValidator
+                                    extractZipToFolder = extractResult
                                     Exit Function
                                 End If
                             End If
@@ -213,11 +213,11 @@ ERR_CHECKIFVALIDPACKAGE:
                             xmlFileTreeNodeContent = xmlFileTreeNode.Content
                             xmlDocumentNode = Nothing
                             For docEntryProgress = 0 To xmlDocuments.NumChildrenHavingTag("Document") - 1
-                                docsrowid = UrlDecode(xmlDocuments.GetNthChildWithTag("Document", docEntryProgress).GetAttrValue("DocumentLink"))
-                                If docsrowid IsNot Nothing Then
+                                subDirDocumentLink = UrlDecode(xmlDocuments.GetNthChildWithTag("Document", docEntryProgress).GetAttrValue("DocumentLink"))
+                                If subDirDocumentLink IsNot Nothing Then
                                     ' At this depth, the Document is matched by subdirectory name,
                                     ' not by file name.
-                                    If docsrowid.IndexOf(xmlSubDirTreeNodeName) <> -1 Then
+                                    If subDirDocumentLink.IndexOf(xmlSubDirTreeNodeName) <> -1 Then
                                         xmlDocumentNode = xmlDocuments.GetNthChildWithTag("Document", docEntryProgress)
                                         Exit For
                                     End If
@@ -313,12 +313,12 @@ ERR_CHECKIFVALIDPACKAGE:
 
 	Public Sub UpdateProjectName()
 		Try
-			Dim global_XML As Chilkat.Xml = New Chilkat.Xml
+			Dim xmlProjects As Chilkat.Xml = New Chilkat.Xml
 
-			global_XML.LoadXml(contentInflate(ckzip.GetEntryByName("projects.txml")))
+			xmlProjects.LoadXml(contentInflate(ckzip.GetEntryByName("projects.txml")))
 
 			Dim newProjectName As String
-			newProjectName = global_XML.FirstChild.GetAttrValue("ProjectName")
+			newProjectName = xmlProjects.FirstChild.GetAttrValue("ProjectName")
 
 			' A name already set by the caller is kept; the package's ProjectName is only a
 			' fallback.
