@@ -29,14 +29,11 @@ Module mShell
             End If
 
 
-        Catch generatedExceptionName As Win32Exception
-            Dim ex As Win32Exception = CType(generatedExceptionName, Win32Exception)
+        Catch ex As Win32Exception
             cmdExecute = 1
-        Catch generatedExceptionName As ArgumentException
-            Dim ex As ArgumentException = CType(generatedExceptionName, ArgumentException)
+        Catch ex As ArgumentException
             cmdExecute = 2
-        Catch generatedExceptionName As ObjectDisposedException
-            Dim ex As ObjectDisposedException = CType(generatedExceptionName, ObjectDisposedException)
+        Catch ex As ObjectDisposedException
             cmdExecute = 3
         Catch ex As Exception
             cmdExecute = 4
