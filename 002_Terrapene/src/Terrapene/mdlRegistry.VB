@@ -4,31 +4,31 @@ Namespace Terrapene
 Module mdlRegistry
 	
 	Public Function CreateNewKey(ByVal ParentKeyHive As Microsoft.Win32.RegistryHive, ByVal SubKeyName As String) As Boolean
-		Dim newKey As Microsoft.Win32.RegistryKey
-		Dim sitekey As Microsoft.Win32.RegistryKey
+		Dim hiveKey As Microsoft.Win32.RegistryKey
+		Dim subKey As Microsoft.Win32.RegistryKey
 		
 		Try
             Select Case ParentKeyHive
                 Case Microsoft.Win32.RegistryHive.ClassesRoot
-                    newKey = Microsoft.Win32.Registry.ClassesRoot
+                    hiveKey = Microsoft.Win32.Registry.ClassesRoot
                 Case Microsoft.Win32.RegistryHive.CurrentConfig
-                    newKey = Microsoft.Win32.Registry.CurrentConfig
+                    hiveKey = Microsoft.Win32.Registry.CurrentConfig
                 Case Microsoft.Win32.RegistryHive.CurrentUser
-                    newKey = Microsoft.Win32.Registry.CurrentUser
+                    hiveKey = Microsoft.Win32.Registry.CurrentUser
                 Case Microsoft.Win32.RegistryHive.DynData
-                    newKey = Microsoft.Win32.Registry.DynData
+                    hiveKey = Microsoft.Win32.Registry.DynData
                 Case Microsoft.Win32.RegistryHive.LocalMachine
-                    newKey = Microsoft.Win32.Registry.LocalMachine
+                    hiveKey = Microsoft.Win32.Registry.LocalMachine
                 Case Microsoft.Win32.RegistryHive.PerformanceData
-                    newKey = Microsoft.Win32.Registry.PerformanceData
+                    hiveKey = Microsoft.Win32.Registry.PerformanceData
                 Case Microsoft.Win32.RegistryHive.Users
-                    newKey = Microsoft.Win32.Registry.Users
+                    hiveKey = Microsoft.Win32.Registry.Users
             End Select
 
-			sitekey = newKey.OpenSubKey(SubKeyName, True)
+			subKey = hiveKey.OpenSubKey(SubKeyName, True)
 			
-			If sitekey Is Nothing Then
-				sitekey = newKey.CreateSubKey(SubKeyName)
+			If subKey Is Nothing Then
+				subKey = hiveKey.CreateSubKey(SubKeyName)
 			End If
 			
 			CreateNewKey = True
@@ -38,68 +38,68 @@ Module mdlRegistry
 	End Function
 	
 	Public Function SetKeyValue(ByVal ParentKeyHive As Microsoft.Win32.RegistryHive, ByVal SubKeyName As String, ByVal ValueName As String, ByVal Value As Object)
-		Dim newKey As Microsoft.Win32.RegistryKey
-		Dim sitekey As Microsoft.Win32.RegistryKey
+		Dim hiveKey As Microsoft.Win32.RegistryKey
+		Dim subKey As Microsoft.Win32.RegistryKey
 		
 		Try
             Select Case ParentKeyHive
                 Case Microsoft.Win32.RegistryHive.ClassesRoot
-                    newKey = Microsoft.Win32.Registry.ClassesRoot
+                    hiveKey = Microsoft.Win32.Registry.ClassesRoot
                 Case Microsoft.Win32.RegistryHive.CurrentConfig
-                    newKey = Microsoft.Win32.Registry.CurrentConfig
+                    hiveKey = Microsoft.Win32.Registry.CurrentConfig
                 Case Microsoft.Win32.RegistryHive.CurrentUser
-                    newKey = Microsoft.Win32.Registry.CurrentUser
+                    hiveKey = Microsoft.Win32.Registry.CurrentUser
                 Case Microsoft.Win32.RegistryHive.DynData
-                    newKey = Microsoft.Win32.Registry.DynData
+                    hiveKey = Microsoft.Win32.Registry.DynData
                 Case Microsoft.Win32.RegistryHive.LocalMachine
-                    newKey = Microsoft.Win32.Registry.LocalMachine
+                    hiveKey = Microsoft.Win32.Registry.LocalMachine
                 Case Microsoft.Win32.RegistryHive.PerformanceData
-                    newKey = Microsoft.Win32.Registry.PerformanceData
+                    hiveKey = Microsoft.Win32.Registry.PerformanceData
                 Case Microsoft.Win32.RegistryHive.Users
-                    newKey = Microsoft.Win32.Registry.Users
+                    hiveKey = Microsoft.Win32.Registry.Users
             End Select
 
-			sitekey = newKey.OpenSubKey(SubKeyName, True)
+			subKey = hiveKey.OpenSubKey(SubKeyName, True)
 			
-			If sitekey Is Nothing Then
-				sitekey = newKey.CreateSubKey(SubKeyName)
+			If subKey Is Nothing Then
+				subKey = hiveKey.CreateSubKey(SubKeyName)
 			End If
 			
-			sitekey.SetValue(ValueName, Value)
+			subKey.SetValue(ValueName, Value)
 		Catch ex As Exception
 		End Try
 		
 	End Function
 	
 	Public Function QueryValue(ByVal ParentKeyHive As Microsoft.Win32.RegistryHive, ByVal SubKeyName As String, ByVal ValueName As String) As Object
-		Dim newKey As Microsoft.Win32.RegistryKey
-		Dim sitekey As Microsoft.Win32.RegistryKey
+		Dim hiveKey As Microsoft.Win32.RegistryKey
+		Dim subKey As Microsoft.Win32.RegistryKey
 		
 		Try
             Select Case ParentKeyHive
                 Case Microsoft.Win32.RegistryHive.ClassesRoot
-                    newKey = Microsoft.Win32.Registry.ClassesRoot
+                    hiveKey = Microsoft.Win32.Registry.ClassesRoot
                 Case Microsoft.Win32.RegistryHive.CurrentConfig
-                    newKey = Microsoft.Win32.Registry.CurrentConfig
+                    hiveKey = Microsoft.Win32.Registry.CurrentConfig
                 Case Microsoft.Win32.RegistryHive.CurrentUser
-                    newKey = Microsoft.Win32.Registry.CurrentUser
+                    hiveKey = Microsoft.Win32.Registry.CurrentUser
                 Case Microsoft.Win32.RegistryHive.DynData
-                    newKey = Microsoft.Win32.Registry.DynData
+                    hiveKey = Microsoft.Win32.Registry.DynData
                 Case Microsoft.Win32.RegistryHive.LocalMachine
-                    newKey = Microsoft.Win32.Registry.LocalMachine
+                    hiveKey = Microsoft.Win32.Registry.LocalMachine
                 Case Microsoft.Win32.RegistryHive.PerformanceData
-                    newKey = Microsoft.Win32.Registry.PerformanceData
+                    hiveKey = Microsoft.Win32.Registry.PerformanceData
                 Case Microsoft.Win32.RegistryHive.Users
-                    newKey = Microsoft.Win32.Registry.Users
+                    hiveKey = Microsoft.Win32.Registry.Users
             End Select
 
-			sitekey = newKey.OpenSubKey(SubKeyName)
+			subKey = hiveKey.OpenSubKey(SubKeyName)
 			
-			If sitekey Is Nothing Then
+			If subKey Is Nothing Then
 				Exit Function
 			End If
 			
-			QueryValue = sitekey.GetValue(ValueName)
+			QueryValue = subKey.GetValue(ValueName)
 		Catch ex As Exception
 			Exit Function
 		End Try
