@@ -280,18 +280,18 @@ Module FileAccess
         Dim rc As DialogResult
         Dim fullURL As String
 
-        Dim targetPath As String
+        Dim targetDomain As String
         Dim targetPort As String
         Dim targetProtocol As String
         Dim targetScript As String
 
         Try
             targetProtocol = mHTTP.GetProtoFromURL(strURL)
-            targetPath = mHTTP.GetDomainFromURL(strURL)
+            targetDomain = mHTTP.GetDomainFromURL(strURL)
             targetPort = CStr(mHTTP.GetPortFromURL(strURL))
             targetScript = mHTTP.GetScriptFromURL(strURL)
 
-            fullURL = LCase(targetProtocol) & "://" & targetPath & ":" & targetPort & targetScript & "?docid=" & docid
+            fullURL = LCase(targetProtocol) & "://" & targetDomain & ":" & targetPort & targetScript & "?docid=" & docid
 
             ' Check to make sure that there is a file to upload
             If Not (IO.File.Exists(Filename)) Then
@@ -351,7 +351,7 @@ Module FileAccess
     ''' </summary>
     Public Function loadString(ByRef Filename As String, ByRef data As String) As Integer
         '' Use for loading text-based files
-        Dim r As FileStream
+        Dim fs As FileStream
         Dim sReader As StreamReader
 
         Dim rc As Integer = 1
@@ -359,8 +359,8 @@ Module FileAccess
         Try
 
             Try
-                r = IO.File.OpenRead(Filename)
-                sReader = New StreamReader(r)
+                fs = IO.File.OpenRead(Filename)
+                sReader = New StreamReader(fs)
                 data = sReader.ReadToEnd()
                 If data.Trim = "" Then
                     rc = 3
@@ -371,7 +371,7 @@ Module FileAccess
                 rc = 4
             Catch uae As System.UnauthorizedAccessException
                 rc = 2
-            Catch i As IO.IOException
+            Catch ioe As IO.IOException
                 rc = 5
             Catch ex As Exception
 
@@ -379,9 +379,9 @@ Module FileAccess
             Finally
 
                 ' Both the stream and its reader are closed here, whichever step failed.
-                If Not (r Is Nothing) Then
+                If Not (fs Is Nothing) Then
 
-                    r.Close()
+                    fs.Close()
                 End If
                 If Not (sReader Is Nothing) Then
 
@@ -440,7 +440,7 @@ Module FileAccess
         Try
             ' Get the filename
 
-            Dim frm As String = System.IO.Path.GetFileNameWithoutExtension(Filename)
+            Dim sBaseName As String = System.IO.Path.GetFileNameWithoutExtension(Filename)
 
             ' The target folder is created before the name and content checks, so it may exist
             ' even when the save is rejected. A Filename without strDirSep makes Substring throw,
@@ -449,7 +449,7 @@ Module FileAccess
             createFolder(sLocation)
             ' Check the filename
 
-            Select Case frm
+            Select Case sBaseName
                 Case "undefined"
                     Return 3
 
@@ -482,7 +482,7 @@ Module FileAccess
             Return 4
         Catch ex2 As System.UnauthorizedAccessException
             Return 2
-        Catch i As IO.IOException
+        Catch ex3 As IO.IOException
             Return 5
         Catch ex As Exception
             showErrorMessage(ex, createParameterObjectArray(Filename, data), Nothing, 0)
@@ -680,19 +680,19 @@ Module FileAccess
     Public Function DownloadDocumentToFile(ByVal URL As String, ByRef localFilename As String, ByVal documentID As String, ByVal NumParts As Integer, Optional ByVal progressControl As Terrapene.mkccontrols.windows.forms.control.evnora_ProgressBar = Nothing, Optional ByVal progressIncrement As Integer = 0) As Integer
         Dim contents() As Byte
         Dim i As Integer
-        Dim myString As String = localFilename
+        Dim originalFilename As String = localFilename
         i = 0
         ' Names are built from the original, e.g. "report.pdf" becomes "report(1).pdf", then
         ' "report(2).pdf". Once i passes 1000 the loop stops, and File.Create truncates any file
         ' already holding that last name.
         Do While IO.File.Exists(localFilename)
             i = i + 1
-            Dim fndpos = myString.LastIndexOf(".")
+            Dim fndpos = originalFilename.LastIndexOf(".")
 
-            If fndpos > myString.LastIndexOfAny(New Char() {"\"c, "/"c}) Then
-                localFilename = myString.Insert(fndpos, "(" & i.ToString & ")")
+            If fndpos > originalFilename.LastIndexOfAny(New Char() {"\"c, "/"c}) Then
+                localFilename = originalFilename.Insert(fndpos, "(" & i.ToString & ")")
             Else
-                localFilename = myString & "(" & i.ToString & ")"
+                localFilename = originalFilename & "(" & i.ToString & ")"
             End If
             If i > 1000 Then
                 Exit Do
@@ -705,18 +705,18 @@ Module FileAccess
         Try
             ' Initialize the target
 
-            Dim temp As String
+            Dim partURL As String
 
-            Dim il As Integer
+            Dim part As Integer
             ' Parts 1 to NumParts are fetched and appended in order. A NumParts below 1 leaves an
             ' empty file and returns 0.
-            For il = 1 To NumParts
+            For part = 1 To NumParts
 
 
                 ' Rnd() makes every request URL distinct.
-                temp = URL & "?docid=" & documentID & "&part=" & il & "&" & Rnd()
+                partURL = URL & "?docid=" & documentID & "&part=" & part & "&" & Rnd()
 
-                contents = myWebClient.DownloadData(temp)
+                contents = myWebClient.DownloadData(partURL)
 
                 ' An empty part stops the download and returns 0. Finally closes the stream, and
                 ' the parts already written stay on disk.
@@ -952,11 +952,11 @@ Module FileAccess
 
             Else
                 If Not (avoidRecursion) Then
-                    Dim ff As Integer = folderExistsSpecial(fileName, False, True)
+                    Dim folderStatus As Integer = folderExistsSpecial(fileName, False, True)
                     ' folderExistsSpecial codes 1 and 2 map to 5 and 6. Any other code leaves 0.
-                    If ff = 1 Then
+                    If folderStatus = 1 Then
                         rc = FILE_MATCH_FOLDER
-                    ElseIf ff = 2 Then
+                    ElseIf folderStatus = 2 Then
                         rc = FILE_MATCH_FOLDER_NO_PERMISSIONS
                     End If
                 End If
@@ -1021,14 +1021,14 @@ Module FileAccess
             Else
                 If Not (avoidRecursion) Then
                     ' fileExistsSpecial codes 1 to 4 map to 3 to 6.
-                    Dim ff As Integer = fileExistsSpecial(folderName.TrimEnd("\"c), False, True)
-                    If ff = 1 Then
+                    Dim fileStatus As Integer = fileExistsSpecial(folderName.TrimEnd("\"c), False, True)
+                    If fileStatus = 1 Then
                         rc = FOLDER_TO_FILE_MATCH_FULL_PERMISSIONS
-                    ElseIf ff = 2 Then
+                    ElseIf fileStatus = 2 Then
                         rc = FOLDER_TO_FILE_MATCH_READ_ONLY
-                    ElseIf ff = 3 Then
+                    ElseIf fileStatus = 3 Then
                         rc = FOLDER_TO_FILE_MATCH_NO_READ
-                    ElseIf ff = 4 Then
+                    ElseIf fileStatus = 4 Then
                         rc = FOLDER_TO_FILE_MATCH_NO_PERMISSIONS
                     End If
                 End If
