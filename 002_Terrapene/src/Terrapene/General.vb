@@ -170,7 +170,7 @@ Module General
                 ' The filter is registered before Application.Run so it sees messages from the
                 ' first one the main window receives.
                 Application.AddMessageFilter(New MessageFilter)
-                Application.Run(CType(liMainForm, System.Windows.Forms.Form))
+                Application.Run(liMainForm)
             Else
                 Throw New Exception("Failed to setup language engine.")
             End If
