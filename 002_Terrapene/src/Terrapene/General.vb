@@ -339,7 +339,7 @@ Module General
     ''' zip is encrypted without testing a password.
     ''' </summary>
     Public Function checkFileEncryption(ByVal filename As String, ByVal password As String) As Integer
-        Dim lbFileAvailable As Integer
+        Dim fileStatus As Integer
         Dim lbSuccess As Boolean
         checkFileEncryption = 0 'unencrypted zipped file
         Try
@@ -350,12 +350,12 @@ Module General
             End If
 
             'check if the file is valid
-            lbFileAvailable = fileExistsSpecial(filename, False, False)
-            If lbFileAvailable = 0 Then
+            fileStatus = fileExistsSpecial(filename, False, False)
+            If fileStatus = 0 Then
                 checkFileEncryption = 4 'file does not exist
                 Exit Function
             End If
-            If lbFileAvailable = 3 OrElse lbFileAvailable = 4 Then
+            If fileStatus = 3 OrElse fileStatus = 4 Then
                 checkFileEncryption = 5 'file not readable
                 Exit Function
             End If
@@ -419,7 +419,7 @@ Module General
     ''' success.
     ''' </summary>
     Public Function importProcessFile(ByVal filename As String, ByRef processFileXML As String, Optional ByVal password As String = "") As Int32
-        Dim lbFileAvailable As Integer
+        Dim fileStatus As Integer
         Dim lbSuccess As Boolean
         importProcessFile = 0 'successful
         Try
@@ -430,12 +430,12 @@ Module General
             End If
 
             'check if the file is valid
-            lbFileAvailable = fileExistsSpecial(filename, False, False)
-            If lbFileAvailable = 0 Then
+            fileStatus = fileExistsSpecial(filename, False, False)
+            If fileStatus = 0 Then
                 importProcessFile = 1 'file does not exist
                 Exit Function
             End If
-            If lbFileAvailable = 3 OrElse lbFileAvailable = 4 Then
+            If fileStatus = 3 OrElse fileStatus = 4 Then
                 importProcessFile = 3 'file not readable
                 Exit Function
             End If
@@ -982,7 +982,7 @@ Module General
     ''' <summary>
     ''' All package reads go through here, including the password test in checkFileEncryption.
     ''' </summary>
-    Public Function contentInflate(ByVal myZipFile As Chilkat.ZipEntry) As String
+    Public Function contentInflate(ByVal entry As Chilkat.ZipEntry) As String
         'this seems to be a bug... inflate does not return the correct string, while inflate to file and file to string does work
         'one differentiator of this file is the comments section contains text...maybe this means that chilkat is reading the comments 
         'and stopping the inflate at that point (the files are the same up to this point in both cases, so the bug would have to be
@@ -990,11 +990,11 @@ Module General
         'maybe we want test for inflate2 errors every time and in the event the error occurs use infate 1... this is not
         'the best case, but it should work
         Dim tempString As String
-        tempString = myZipFile.InflateToString2()
+        tempString = entry.InflateToString2()
         ' A lone "<" is taken to mean the entry holds UTF-16 text. In that case the raw bytes are
         ' decoded as little-endian UTF-16 instead.
         If tempString = "<" Then
-            tempString = System.Text.Encoding.Unicode.GetString(myZipFile.Inflate)
+            tempString = System.Text.Encoding.Unicode.GetString(entry.Inflate)
         End If
         contentInflate = tempString
     End Function
