@@ -54,7 +54,7 @@ Namespace Terrapene
             txtPageCount = CType(PageFooter.Controls(2), DataDynamics.ActiveReports.TextBox)
         End Sub
 
-        Private Sub arProcess_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
+        Private Sub arDocumentErrors_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
             ' Created at report start, before any Detail formatting, because Detail_Format writes
             ' to this subreport's data source.
             subDocuments1.Report = New arSubDocuments
