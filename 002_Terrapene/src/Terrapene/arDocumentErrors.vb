@@ -72,10 +72,7 @@ Namespace Terrapene
             Catch ex As Exception
                 ' The failure is shown with the event arguments and is not rethrown from this
                 ' handler.
-                Dim vStack As Object() = {sender, e}
-                Dim vValues As Object()
-                vValues = createParameterObjectArray(vStack)
-                showErrorMessage(ex, vValues, Nothing, 0)
+                showErrorMessage(ex, createParameterObjectArray(New Object() {sender, e}), Nothing, 0)
             End Try
         End Sub
 
