@@ -114,7 +114,7 @@ Namespace Terrapene
       ' Row height is the text box's bottom plus a 0.2 margin; for "none" rows it stays at the 0.2
       ' set above.
       If ds.Field("@MessageText") <> "none" Then
-        Me.txtMessageText.Text = mHTTP.UrlDecode(CStr(mHTTP.URLEncode(CStr(ds.Field("@MessageText"))).Replace("%0d", ControlChars.CrLf)))
+        Me.txtMessageText.Text = mHTTP.UrlDecode(mHTTP.URLEncode(CStr(ds.Field("@MessageText"))).Replace("%0d", ControlChars.CrLf))
         Me.Detail.Height = Me.txtMessageText.Top + Me.txtMessageText.Height + 0.2
       End If
     End Sub

@@ -71,7 +71,7 @@ Namespace Terrapene
       ' Encoding exposes each carriage return as "%0d", which is swapped for CR LF before decoding
       ' so stored line breaks print as new lines. The match is case-sensitive, so an uppercase
       ' "%0D" is left as it is.
-      Me.txtAuditDetails.Text = mHTTP.UrlDecode(CStr(mHTTP.URLEncode(CStr(ds.Field("@AuditDetails"))).Replace("%0d", ControlChars.CrLf)))
+      Me.txtAuditDetails.Text = mHTTP.UrlDecode(mHTTP.URLEncode(CStr(ds.Field("@AuditDetails"))).Replace("%0d", ControlChars.CrLf))
     End Sub
 
     ''' <summary>
