@@ -74,7 +74,7 @@ Namespace Terrapene
       ' below, so it must be read first. Empty or non-numeric text throws at this conversion.
       Dim FindingType As Integer = CInt(Me.Field3.Text)
       ' Distance the rows under the file location move up when it is hidden.
-      Dim intTop As Single = 0.188F
+      Dim sngShift As Single = 0.188F
 
       ' Shown again on every row because an earlier row may have hidden them.
       Me.lblFileLocation.Visible = True
@@ -85,7 +85,7 @@ Namespace Terrapene
       If blnMovedUp Then
         ' Must list the same eight controls that are moved up below.
         For Each ctlMoved As ARControl In New ARControl() {lblFailure, lblProcess, lblSection, lblTurtle, Field3, Field4, Field5, Field6}
-          ctlMoved.Top += intTop
+          ctlMoved.Top += sngShift
         Next
         blnMovedUp = False
       End If
@@ -124,14 +124,14 @@ Namespace Terrapene
           Me.lblFileLocation.Visible = False
           Me.Field2.Visible = False
 
-          lblFailure.Top -= intTop
-          lblProcess.Top -= intTop
-          lblSection.Top -= intTop
-          lblTurtle.Top -= intTop
-          Field3.Top -= intTop
-          Field4.Top -= intTop
-          Field5.Top -= intTop
-          Field6.Top -= intTop
+          lblFailure.Top -= sngShift
+          lblProcess.Top -= sngShift
+          lblSection.Top -= sngShift
+          lblTurtle.Top -= sngShift
+          Field3.Top -= sngShift
+          Field4.Top -= sngShift
+          Field5.Top -= sngShift
+          Field6.Top -= sngShift
           blnMovedUp = True
       End Select
 
