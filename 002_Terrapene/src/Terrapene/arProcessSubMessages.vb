@@ -82,8 +82,8 @@ Namespace Terrapene
         Me.Detail.Height = 0.2F
       Else
         Me.lblCommentBy.Text = liLanguageEngine.GetListItem("061aec97-d40b-4434-8416-49714e1cf089")
-        Dim tmpString As String = CType(ds.Field("@UpdateDate"), String)
-        Me.txtUpdateDate.Text = Format(tmpString, "Medium Date") & " - " & Format(tmpString, "Short Time")
+        Dim strUpdateDate As String = CType(ds.Field("@UpdateDate"), String)
+        Me.txtUpdateDate.Text = Format(strUpdateDate, "Medium Date") & " - " & Format(strUpdateDate, "Short Time")
       End If
       ' Only "1" shows the finding; any other value hides it, though its data is still loaded
       ' below.
