@@ -54,7 +54,7 @@ Namespace Terrapene
             txtPageCount = CType(PageFooter.Controls(2), DataDynamics.ActiveReports.TextBox)
         End Sub
 
-        Private Sub arProcess_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
+        Private Sub arDocumentErrors_ReportStart(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ReportStart
             ' Created at report start, before any Detail formatting, because Detail_Format writes
             ' to this subreport's data source.
             subDocuments1.Report = New arSubDocuments
@@ -72,10 +72,7 @@ Namespace Terrapene
             Catch ex As Exception
                 ' The failure is shown with the event arguments and is not rethrown from this
                 ' handler.
-                Dim vStack As Object() = {sender, e}
-                Dim vValues As Object()
-                vValues = createParameterObjectArray(vStack)
-                showErrorMessage(ex, vValues, Nothing, 0)
+                showErrorMessage(ex, createParameterObjectArray(New Object() {sender, e}), Nothing, 0)
             End Try
         End Sub
 
