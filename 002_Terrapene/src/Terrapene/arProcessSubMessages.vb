@@ -1,6 +1,5 @@
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
-Imports BelriMex.SupportLibrary
 Namespace Terrapene
   ''' <summary>
   ''' Sub-report listing process notes and findings. A row that is a finding also prints it through

@@ -1,6 +1,5 @@
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
-Imports BelriMex.SupportLibrary
 Namespace Terrapene
   ''' <summary>
   ''' Sub-report listing linked documents with their type and location.

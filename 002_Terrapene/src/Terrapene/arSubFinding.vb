@@ -1,6 +1,5 @@
 Imports DataDynamics.ActiveReports
 Imports DataDynamics.ActiveReports.Document
-Imports BelriMex.SupportLibrary
 Namespace Terrapene
   ''' <summary>
   ''' Sub-report that prints one audit finding: its level, its details and the translated captions
