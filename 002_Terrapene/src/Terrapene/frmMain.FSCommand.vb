@@ -15,7 +15,7 @@ Partial Friend Class frmMain
             Return
         End If
         log("VB: FSCOMMAND """ & e.command & """ args """ & e.args & """", 5)
-        Dim a() As String
+        Dim args() As String
         Select Case e.command
             ' start/menus
             Case "END"
@@ -24,8 +24,8 @@ Partial Friend Class frmMain
                 Application.Exit()
 
             Case "MENUUPDATE"
-                a = splitFSArgs(e.args, 11)
-                MenuUpdate(CBool(a(0)), CShort(a(1)), CShort(a(2)), CShort(a(3)), CShort(a(4)), CShort(a(5)), CBool(a(6)), CBool(a(7)), CBool(If(a(8), "False")), CBool(If(a(9), "False")), CBool(If(a(10), "False")))
+                args = splitFSArgs(e.args, 11)
+                MenuUpdate(CBool(args(0)), CShort(args(1)), CShort(args(2)), CShort(args(3)), CShort(args(4)), CShort(args(5)), CBool(args(6)), CBool(args(7)), CBool(If(args(8), "False")), CBool(If(args(9), "False")), CBool(If(args(10), "False")))
 
             Case "LASTMENUUPDATE"
                 LastMenuUpdate()
@@ -37,8 +37,8 @@ Partial Friend Class frmMain
                 GetAppSettings()
 
             Case "OPENWEBPAGE"
-                a = splitFSArgs(e.args, 2, 0)
-                sf.SetVariable("FSReturnValue", CStr(openWebPage(a(0), If(a(1), "0"))))
+                args = splitFSArgs(e.args, 2, 0)
+                sf.SetVariable("FSReturnValue", CStr(openWebPage(args(0), If(args(1), "0"))))
 
             Case "VALIDATEWEBPAGE"
                 Dim url As String = e.args, hasUnicode As Integer
@@ -47,8 +47,8 @@ Partial Friend Class frmMain
                 sf.SetVariable("FSReturnValue", valid)
 
             Case "LOADHELPFILE"
-                a = splitFSArgs(e.args, 2)
-                LoadHelpFile(a(0), a(1))
+                args = splitFSArgs(e.args, 2)
+                LoadHelpFile(args(0), args(1))
 
             Case "SHOWPROGRESS"
                 ShowProgress(CSng(e.args))
@@ -58,8 +58,8 @@ Partial Friend Class frmMain
 
             ' files
             Case "SAVESTRING"
-                a = splitFSArgs(e.args, 2)
-                sf.SetVariable("FSReturnValue", CStr(saveString(a(0), a(1))))
+                args = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(saveString(args(0), args(1))))
 
             Case "LOADSTRING"
                 Dim data As String = ""
@@ -83,22 +83,22 @@ Partial Friend Class frmMain
                 sf.SetVariable("FSReturnValue", CStr(deleteFolder(e.args)))
 
             Case "COPYFILE"
-                a = splitFSArgs(e.args, 2)
-                copyFile(a(0), a(1))
+                args = splitFSArgs(e.args, 2)
+                copyFile(args(0), args(1))
 
             Case "COPYFILERETURNEXISTS"
-                a = splitFSArgs(e.args, 2)
+                args = splitFSArgs(e.args, 2)
                 Try
-                    sf.SetVariable("FSReturnValue", CStr(copyFileReturnExists(a(0), a(1))))
+                    sf.SetVariable("FSReturnValue", CStr(copyFileReturnExists(args(0), args(1))))
                 Catch ex As IO.PathTooLongException
                     log("VB: COPYFILERETURNEXISTS path too long", 5)
                     sf.SetVariable("FSReturnValue", CStr(False))
                 End Try
 
             Case "MOVEPATH"
-                a = splitFSArgs(e.args, 4)
-                Dim moved As String = movePath(a(0), a(1), CBool(a(2)), CBool(If(a(3), "True")))
-                sf.SetVariable("FSReturnData", a(1))
+                args = splitFSArgs(e.args, 4)
+                Dim moved As String = movePath(args(0), args(1), CBool(args(2)), CBool(If(args(3), "True")))
+                sf.SetVariable("FSReturnData", args(1))
                 sf.SetVariable("FSReturnValue", moved)
 
             Case "FILEEXISTS"
@@ -118,19 +118,19 @@ Partial Friend Class frmMain
                 check.Start()
 
             Case "SELECTFILE"
-                a = splitFSArgs(e.args, 2, 0)
-                sf.SetVariable("FSReturnValue", selectFile(a(0), If(a(1), "")))
+                args = splitFSArgs(e.args, 2, 0)
+                sf.SetVariable("FSReturnValue", selectFile(args(0), If(args(1), "")))
 
             Case "SELECTFOLDER"
                 sf.SetVariable("FSReturnValue", selectFolder(e.args))
 
             Case "SELECTFILETOSAVE"
-                a = splitFSArgs(e.args, 5, 0)
-                sf.SetVariable("FSReturnValue", selectFileToSave(a(0), If(a(1), ""), If(a(2), ""), If(a(3), ""), If(a(4), "")))
+                args = splitFSArgs(e.args, 5, 0)
+                sf.SetVariable("FSReturnValue", selectFileToSave(args(0), If(args(1), ""), If(args(2), ""), If(args(3), ""), If(args(4), "")))
 
             Case "EXECUTE"
-                a = splitFSArgs(e.args, 2)
-                sf.SetVariable("FSReturnValue", CStr(cmdExecute(a(0), If(a(1), ""))))
+                args = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(cmdExecute(args(0), If(args(1), ""))))
 
             Case "REMOVEGUIDS"
                 Dim text As String = e.args
@@ -146,62 +146,62 @@ Partial Friend Class frmMain
                 sf.SetVariable("FSReturnValue", generateValidString(e.args))
 
             Case "HASHMATCHESFILE"
-                a = splitFSArgs(e.args, 2)
-                sf.SetVariable("FSReturnValue", CStr(hashMatchesFile(a(0), a(1))))
+                args = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(hashMatchesFile(args(0), args(1))))
 
 
             ' packages
             Case "CHECKFILEENCRYPTION"
-                a = splitFSArgs(e.args, 2)
-                sf.SetVariable("FSReturnValue", CStr(checkFileEncryption(a(0), a(1))))
+                args = splitFSArgs(e.args, 2)
+                sf.SetVariable("FSReturnValue", CStr(checkFileEncryption(args(0), args(1))))
 
             Case "IMPORTPROCESSFILE"
-                a = splitFSArgs(e.args, 2)
+                args = splitFSArgs(e.args, 2)
                 Dim processFileXML As String = ""
-                sf.SetVariable("FSReturnValue", CStr(importProcessFile(a(0), processFileXML, If(a(1), ""))))
+                sf.SetVariable("FSReturnValue", CStr(importProcessFile(args(0), processFileXML, If(args(1), ""))))
                 sf.SetVariable("FSReturnData", processFileXML)
 
             Case "CREATEPACKAGE"
-                a = splitFSArgs(e.args, 6, 4)
+                args = splitFSArgs(e.args, 6, 4)
                 TerrapeneForms.FormInitialize(TerrapeneForms.CreatePackageForm)
                 With TerrapeneForms.CreatePackageForm
-                    .mProjectID = a(0) : .mServerURL = a(1) : .filename = a(2) : .password = a(3)
-                    .customStandardsXMLString = a(4) : .offlineprojectid = If(a(5), "")
+                    .mProjectID = args(0) : .mServerURL = args(1) : .filename = args(2) : .password = args(3)
+                    .customStandardsXMLString = args(4) : .offlineprojectid = If(args(5), "")
                     .ShowDialog() : .Hide() : .Close()
                 End With
                 sf.SetVariable("FSReturnValue", CStr(globalCreatePackageErrorNumber))
 
             Case "IMPORTPACKAGE"
-                a = splitFSArgs(e.args, 5)
+                args = splitFSArgs(e.args, 5)
                 TerrapeneForms.FormInitialize(TerrapeneForms.ImportPackageForm)
                 With TerrapeneForms.ImportPackageForm
-                    .mPostPage = a(0) : .projectName = a(1) : .mUserID = a(2) : .fileName = a(3) : .filePassword = If(a(4), "")
+                    .mPostPage = args(0) : .projectName = args(1) : .mUserID = args(2) : .fileName = args(3) : .filePassword = If(args(4), "")
                     .ShowDialog() : .Hide() : .Close()
                 End With
                 sf.SetVariable("FSReturnValue", CStr(globalImportPackageErrorNumber))
 
             ' documents
             Case "UPLOADFILE"
-                a = splitFSArgs(e.args, 4)
-                sf.SetVariable("FSReturnValue", CStr(uploadFile(a(0), a(1), a(2), If(a(3), "536870912"))))
+                args = splitFSArgs(e.args, 4)
+                sf.SetVariable("FSReturnValue", CStr(uploadFile(args(0), args(1), args(2), If(args(3), "536870912"))))
 
             Case "FILEVIEW"
-                a = splitFSArgs(e.args, 6)
-                sf.SetVariable("FSReturnValue", CStr(fileView(a(0), a(1), a(2), CInt(a(3)), CLng(a(4)), CBool(a(5)))))
+                args = splitFSArgs(e.args, 6)
+                sf.SetVariable("FSReturnValue", CStr(fileView(args(0), args(1), args(2), CInt(args(3)), CLng(args(4)), CBool(args(5)))))
 
             Case "DOWNLOADEXECUTE"
-                a = splitFSArgs(e.args, 3)
-                globalExecutedDocID = a(0)
-                globalExecutedFile = a(1)
-                globalExecutedUploadURL = a(2)
+                args = splitFSArgs(e.args, 3)
+                globalExecutedDocID = args(0)
+                globalExecutedFile = args(1)
+                globalExecutedUploadURL = args(2)
                 Me.Enabled = False
                 TerrapeneForms.DownloadExecuteForm.Show()
 
             Case "IMPORTDOCUMENTS"
-                a = splitFSArgs(e.args, 3, 0)
+                args = splitFSArgs(e.args, 3, 0)
                 TerrapeneForms.FormInitialize(TerrapeneForms.ImportDocumentsForm)
                 With TerrapeneForms.ImportDocumentsForm
-                    .documentString = a(0) : .ServerPath = a(1) : .maxUpload = CLng(If(a(2), "536870912"))
+                    .documentString = args(0) : .ServerPath = args(1) : .maxUpload = CLng(If(args(2), "536870912"))
                     .ShowDialog() : .Hide() : .Close()
                 End With
                 sf.SetVariable("FSReturnValue", importDocumentsXMLString)
@@ -222,24 +222,24 @@ Partial Friend Class frmMain
 
             ' standards
             Case "LOADSTANDARDLANGUAGE"
-                a = splitFSArgs(e.args, 4, 1)
+                args = splitFSArgs(e.args, 4, 1)
                 Dim standardNode As New Chilkat.Xml
-                standardNode.LoadXml(a(1))
-                gFlashStandardObject = a(2)
-                loadLanguageValuesForStandard(a(0), standardNode, a(2), CBool(a(3)))
+                standardNode.LoadXml(args(1))
+                gFlashStandardObject = args(2)
+                loadLanguageValuesForStandard(args(0), standardNode, args(2), CBool(args(3)))
 
             Case "STANDARDFILECHECK"
-                a = splitFSArgs(e.args, 2, 0)
-                gStandardFileCheckXML = a(0)
-                gStandardFileCheckURL = a(1)
+                args = splitFSArgs(e.args, 2, 0)
+                gStandardFileCheckXML = args(0)
+                gStandardFileCheckURL = args(1)
                 gStandardsFileCheckThread = New Threading.Thread(AddressOf standardFileCheckThreaded)
                 gStandardsFileCheckThread.Start()
 
             ' IME
             Case "UPDATEIMEPOSITION"
-                a = splitFSArgs(e.args, 2)
-                gCurrentTextX = CInt(a(0))
-                gCurrentTextWidth = CInt(a(1))
+                args = splitFSArgs(e.args, 2)
+                gCurrentTextX = CInt(args(0))
+                gCurrentTextWidth = CInt(args(1))
                 updateIMEWindowPosition(gCurrentTextX, gCurrentTextWidth)
 
             Case "ENABLEIME"
@@ -272,8 +272,8 @@ Partial Friend Class frmMain
                 TerrapeneForms.LogForm.updateLog(sf)
 
             Case "LOG"
-                a = splitFSArgs(e.args, 2, 0)
-                log(a(0), CShort(If(a(1), "5")))
+                args = splitFSArgs(e.args, 2, 0)
+                log(args(0), CShort(If(args(1), "5")))
 
 
             Case Else
