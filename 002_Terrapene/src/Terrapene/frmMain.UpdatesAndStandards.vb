@@ -169,7 +169,7 @@ Partial Friend Class frmMain
 	
 	
     Private Function RunUpdater(ByVal CommandLineArgs As String) As Boolean
-        Dim sCode As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
+        Dim sProgramFilesDir As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
         Dim sLoc As String
         Dim sID As String = "{5BFAFF26-A34F-4960-8E64-EB2DCB52E26A}"
 
@@ -203,10 +203,10 @@ Partial Friend Class frmMain
                 If iNumUpdates > 0 Then
 
                     Dim sPrompt As String
-                    Dim sObvarixUpdateID As String = "{5BFAFF26-A34F-4960-8E64-EB2DCB52E26A}"
+                    Dim sUpdaterID As String = "{5BFAFF26-A34F-4960-8E64-EB2DCB52E26A}"
                     Dim sLoc As String
 
-                    sLoc = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sObvarixUpdateID, "ApplicationLocation")
+                    sLoc = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sUpdaterID, "ApplicationLocation")
 
                     ' With no registered updater location, the user is offered a web page instead
                     ' of running the updater.
@@ -258,10 +258,10 @@ Partial Friend Class frmMain
     Private Sub CheckForUpdatesStartup()
         Try
             Dim sPrompt As String
-            Dim sObvarixUpdateID As String = "{5BFAFF26-A34F-4960-8E64-EB2DCB52E26A}"
+            Dim sUpdaterID As String = "{5BFAFF26-A34F-4960-8E64-EB2DCB52E26A}"
             Dim sLoc As String
 
-            sLoc = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sObvarixUpdateID, "ApplicationLocation")
+            sLoc = QueryValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Minedex\Products\" & sUpdaterID, "ApplicationLocation")
 
             ' The startup check runs only when an updater location is registered and the global
             ' check setting is on. Otherwise no prompt or message appears.
