@@ -493,13 +493,13 @@ Partial Friend Class frmMain
     ''' box is closed.
     ''' </summary>
     Public Sub mnuHelpAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuHelpAbout.Click
-        Dim udfSplash As frmAbout
+        Dim fAbout As frmAbout
 
         fsmenu("ABOUT")
 
-        udfSplash = New frmAbout()
-        udfSplash.ShowDialog(Me)
-        udfSplash.Dispose()
+        fAbout = New frmAbout()
+        fAbout.ShowDialog(Me)
+        fAbout.Dispose()
     End Sub
     Public Sub mnuHelpAdditional_Popup(ByVal eventSender As System.Object, ByVal eventArgs As EventArgs) Handles mnuHelpAdditional.Popup
         mnuHelpAdditional_Click(eventSender, eventArgs)
