@@ -355,7 +355,7 @@ Partial Friend Class frmMain
     Sub OpenProcessReport(ByRef xmldata As String)
         Try
             Dim turtleBoxNode As Chilkat.Xml, processNode As Chilkat.Xml, tmpProcessNode As Chilkat.Xml
-            Dim parentProcessID As String, indexProcessID As String, ownerID As String
+            Dim answerTypeID As String, indexProcessID As String, ownerID As String
             Dim turtlebox As Chilkat.Xml, processMap As Chilkat.Xml
             Dim ownerNode As Chilkat.Xml
             Dim processID As String
@@ -451,10 +451,10 @@ Partial Friend Class frmMain
                     ' than attached.
                     If Not turtleBoxNode Is Nothing Then
                         'get answer type
-                        parentProcessID = turtleBoxNode.GetAttrValue("fkAnswerTypeID")
+                        answerTypeID = turtleBoxNode.GetAttrValue("fkAnswerTypeID")
                         ' The question's fkAnswerTypeID decides how AnswerResponse is rewritten
                         ' before the answer is attached under the question.
-                        Select Case parentProcessID
+                        Select Case answerTypeID
                             ' AnswerResponse holds a process ID. It becomes "- " plus the
                             ' ProcessName from the process map, or "--Unknown--" when the ID is
                             ' not in the map. Type 2 follows the same rule.
