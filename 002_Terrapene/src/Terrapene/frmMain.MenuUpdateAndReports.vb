@@ -376,7 +376,7 @@ Partial Friend Class frmMain
             processMap = reportXML.ExtractChildByName("ProcessMap", "", "")
 
             log("There are " & CStr(reportXML.GetChildWithTag("Processes").NumChildren - 1) & " children", 5)
-            For i = 0 To CInt(reportXML.GetChildWithTag("Processes").NumChildren - 1)
+            For i = 0 To reportXML.GetChildWithTag("Processes").NumChildren - 1
                 processNode = reportXML.GetChildWithTag("Processes").GetChild(i)
                 log("Loading process " & i, 5)
                 ' Every process gets the same TurtleBox templates, each searched from the top of
